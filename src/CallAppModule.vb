@@ -77,6 +77,7 @@ Module CallAppModule
         ''' <summary>
         ''' Field order must match the native process information structure that the call fills in.
         ''' </summary>
+        <System.Runtime.InteropServices.StructLayout(System.Runtime.InteropServices.LayoutKind.Sequential)> _
         Public Class ProcessInfo
             Public hProcess As IntPtr
             Public hThread As IntPtr

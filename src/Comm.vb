@@ -9,6 +9,7 @@ Partial Module Module2
     ''' </summary>
     Public Class Comm
 
+        <StructLayout(LayoutKind.Sequential)> _
         Private Class OVERLAPPED
             Public Internal As Integer
             Public InternalHigh As Integer

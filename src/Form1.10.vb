@@ -162,9 +162,9 @@ Partial Public Class Form1
 
 
     Private Sub btnPPSCheck_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPPSCheck.Click
-        ' The timer is stopped so no tick reads the port while AlexSetupGPS uses it.
+        ' The timer is stopped so no tick reads the port while SelreliaSetupGPS uses it.
         TimerGPS.Enabled = False
-        AlexSetupGPS(GPSComm.mintHandle, 7)
+        SelreliaSetupGPS(GPSComm.mintHandle, 7)
 
     End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class Form1
 
         ' SkipFirstGPS makes the next tick only purge the port, dropping data buffered during the
         ' sync.
-        AlexSyncToRTC()
+        SelreliaSyncToRTC()
         SkipFirstGPS = True
         TimerGPS.Enabled = True
         Cursor.Current = Cursors.Default
@@ -524,10 +524,10 @@ Done:
         ' latitude; both are turned into UTM here so the rest of the code works in metres.
         If typ = "COORD LATLON" Then
             GpsDataReceived.Datum = 24
-            AlexSetSetupInfo(GpsDataReceived)
+            SelreliaSetSetupInfo(GpsDataReceived)
             GpsDataReceived.Lat = cMapInfo.TLNorthing
             GpsDataReceived.Lon = cMapInfo.TLEasting
-            AlexLatLonToUTM(GpsDataReceived)
+            SelreliaLatLonToUTM(GpsDataReceived)
             cMapInfo.TLEasting = GpsDataReceived.easting
             cMapInfo.TLNorthing = GpsDataReceived.northing
         End If
@@ -553,7 +553,7 @@ Done:
             myInput = myStreamReader.ReadLine
             Stemp = Split(myInput, ":")
             GpsDataReceived.Lat = Convert.ToDouble(Stemp(1))
-            AlexLatLonToUTM(GpsDataReceived)
+            SelreliaLatLonToUTM(GpsDataReceived)
             ' For lat/lon maps the file resolutions are replaced by the UTM span between the two
             ' corners over the box size. Easting grows eastward, so ResX comes out negative for a
             ' second corner east of the top-left.
@@ -628,8 +628,8 @@ Done:
 
             GpsDataReceived.Lat = wpoints(xy)
             GpsDataReceived.Lon = wpoints(xy + 1)
-            AlexSetSetupInfo(GpsDataReceived)
-            AlexLatLonToUTM(GpsDataReceived)
+            SelreliaSetSetupInfo(GpsDataReceived)
+            SelreliaLatLonToUTM(GpsDataReceived)
             Dim X As Double
             Dim Y As Double
 

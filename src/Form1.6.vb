@@ -8,7 +8,11 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public Shared Sub Main()
-
+        Dim splashThread As New Thread(AddressOf StartSplash)
+        splashThread.IsBackground = True
+        SplashForm.Up.Reset()
+        splashThread.Start()
+        SplashForm.Up.WaitOne(5000)
         Application.Run(New Form1())
     End Sub
 

@@ -32,7 +32,7 @@ Partial Public Class Form1
     ''' </summary>
     Function ReadAllSensors() As Boolean
 
-        AlexGetDataInfo(GpsDataReceived)
+        SelreliaGetDataInfo(GpsDataReceived)
         If hFileOpen Then
             Dim ffMem As Integer
             ffMem = GpsDataReceived.FreeMemory
@@ -321,7 +321,7 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         End If
         ReDim txbuff(data.Length - 1)
         txbuff = objEncoder.GetBytes(data)
-        AlexWriteFile(txbuff, txbuff.Length)
+        SelreliaWriteFile(txbuff, txbuff.Length)
 
     End Function
 
@@ -332,7 +332,7 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         Dim dlg As New SaveFileDialog()
         If TabControl1.SelectedIndex <> 1 Then Exit Sub
         Dim Value As Integer
-        Value = AlexMemoryFull
+        Value = SelreliaMemoryFull
         ' Opening a new file is refused below 30000 free memory units.
         If Value < 30000 Then
             MessageBox.Show("If Auto Data Backup not enabled, Please BACKUP all the data files from \TempMag Data  folder, THEN  point to INFO TAB to erase the memory)", "DRAM MEMORY FULL", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) : Exit Sub
@@ -363,7 +363,7 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         If File.Exists(DataStoragePath) = True Then
             GoTo NoWriteHeader
         End If
-        hFileOpen = AlexOpenFile(DataStoragePath)
+        hFileOpen = SelreliaOpenFile(DataStoragePath)
         If hFileOpen <> -1 Then
             FileHeader(False)
         End If
@@ -463,7 +463,7 @@ Head:
         ' Each string becomes one CRLF-terminated line, encoded by objEncoder.
         value = value + vbCrLf
         ReDim txbuff(value.Length - 1) : txbuff = objEncoder.GetBytes(value)
-        AlexWriteFile(txbuff, txbuff.Length)
+        SelreliaWriteFile(txbuff, txbuff.Length)
 
     End Function
 
@@ -527,7 +527,7 @@ Head:
     End Sub
 
     Public Sub ReadAdvantechKey(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' rtnObject is written by the AlexReadKeypad loop; this loop only reads it.
+        ' rtnObject is written by the SelreliaReadKeypad loop; this loop only reads it.
         While ApplicationON
             If rtnObject = 1 Then
                 TabControl1.Invoke(New System.EventHandler(AddressOf Me.UpdateTabControl1))
@@ -538,18 +538,18 @@ Head:
     Public Sub UI_Measure()
         While ApplicationON
             rtnObject_UI_Measure = WaitForSingleObject(hEvent_UI_Measure, 0)
-            AlexGetDataInfo(GpsDataReceived)
+            SelreliaGetDataInfo(GpsDataReceived)
             ' DivBy is the signal from the measuring side. It is cleared and written back right
             ' after the tick so each signal runs TimerMeasur_Tick once on the UI thread.
             If GpsDataReceived.MeasureThreadAlive = 1 And GpsDataReceived.DivBy = 1 Then
                 Me.Invoke(New System.EventHandler(AddressOf Me.TimerMeasur_Tick))
                 GpsDataReceived.DivBy = 0
-                AlexSetSetupInfo(GpsDataReceived)
+                SelreliaSetSetupInfo(GpsDataReceived)
             End If
         End While
     End Sub
 
-    Sub AlexReadKeypad()
+    Sub SelreliaReadKeypad()
 
         With Me
             ' A named auto-reset event, created unsignaled, which the hotkey side signals.

@@ -39,7 +39,7 @@ Partial Public Class Form1
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
-        AlexSetCursor(wpXY(idlastwpXY) + 6, wpXY(idlastwpXY + 1) + 48)
+        SelreliaSetCursor(wpXY(idlastwpXY) + 6, wpXY(idlastwpXY + 1) + 48)
 
     End Sub
     Public Sub WPDOWN(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -79,7 +79,7 @@ Partial Public Class Form1
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
-        AlexSetCursor(wpXY(idlastwpXY) + 6, wpXY(idlastwpXY + 1) + 48)
+        SelreliaSetCursor(wpXY(idlastwpXY) + 6, wpXY(idlastwpXY + 1) + 48)
 
     End Sub
     Public Sub SETCOURSELINE(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -108,21 +108,21 @@ Partial Public Class Form1
             GpsDataReceived.dX = Convert.ToInt32(txtboxdX.Text)
             GpsDataReceived.dY = Convert.ToInt32(txtboxdY.Text)
             GpsDataReceived.dZ = Convert.ToInt32(txtboxdZ.Text)
-            AlexSetSetupInfo(GpsDataReceived)
+            SelreliaSetSetupInfo(GpsDataReceived)
 
             Cursor.Current = Cursors.WaitCursor
             Application.DoEvents()
 
             ' Up to five read attempts; a nonzero result counts as a fix and jumps to sl0.
             For i As Integer = 5 To 1 Step -1
-                If AlexReadGPS(GPSComm.mintHandle, GpsDataReceived) <> 0 Then GoTo sl0
+                If SelreliaReadGPS(GPSComm.mintHandle, GpsDataReceived) <> 0 Then GoTo sl0
             Next
             Cursor.Current = Cursors.Default
             Application.DoEvents()
 
             MessageBox.Show("GPS Not Initialized")
             Exit Sub
-sl0:        AlexGetDataInfo(GpsDataReceived)
+sl0:        SelreliaGetDataInfo(GpsDataReceived)
             GpsDataReceived.lat1 = GpsDataReceived.Lat
             GpsDataReceived.lon1 = GpsDataReceived.Lon
             ' Converts the GPS fix to map pixels from the top-left corner, then applies the
@@ -137,21 +137,21 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
             If xe < 0 Then xe = xe * -1
             If ye < 0 Then ye = ye * -1
             ' From here easting and northing no longer hold the GPS fix. They hold the selected
-            ' waypoint's map position minus the dX/dY offset, which AlexUTMToLatLon converts.
+            ' waypoint's map position minus the dX/dY offset, which SelreliaUTMToLatLon converts.
             ' lat1/lon1 keep the fix read above.
             GpsDataReceived.easting = cMapInfo.TLEasting - (xs * cMapInfo.ResX)
             GpsDataReceived.northing = cMapInfo.TLNorthing - (ys * cMapInfo.ResY)
             GpsDataReceived.easting = GpsDataReceived.easting - GpsDataReceived.dX
             GpsDataReceived.northing = GpsDataReceived.northing - GpsDataReceived.dY
 
-            AlexSetSetupInfo(GpsDataReceived)
-            AlexUTMToLatLon()
+            SelreliaSetSetupInfo(GpsDataReceived)
+            SelreliaUTMToLatLon()
         Else
             MessageBox.Show("GPS Not Initialized")
             Exit Sub
         End If
 
-        AlexGetDataInfo(GpsDataReceived)
+        SelreliaGetDataInfo(GpsDataReceived)
 
         myPen = New Pen(Color.Orange)
         ' Copy of the map taken before the course line is drawn, so a "No" answer can paint it
@@ -178,7 +178,7 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
             ' matches a real position.
             GpsDataReceived.lat1 = 500
             GpsDataReceived.lon1 = 500
-            AlexSetSetupInfo(GpsDataReceived)
+            SelreliaSetSetupInfo(GpsDataReceived)
         Else
             ' Leaving waypoint mode makes the guard at the top block further waypoint stepping and
             ' course setting.
@@ -204,7 +204,7 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
         If GpsDataReceived.MeasureThreadAlive = 1 Then btnMeasure.Invoke(New System.EventHandler(AddressOf btnMeasure_Click))
 
         ' hFileOpen is reset to 0 so later code treats no file as open.
-        If hFileOpen <> 0 Then AlexCloseFile(hFileOpen)       'close the open file if any
+        If hFileOpen <> 0 Then SelreliaCloseFile(hFileOpen)       'close the open file if any
         hFileOpen = 0
 
         Par = Mid(filename, 1, 13)
@@ -220,7 +220,7 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
         File.Copy(filename, filenameFlash, True)
         Cursor.Current = Cursors.Default
 
-        AlexRunAudio(1)
+        SelreliaRunAudio(1)
         Me.Text = ""
     End Sub
     Public Sub BackupDataToFlash(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -263,7 +263,7 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
             fileEntries = Directory.GetFiles("\DiskOnChip\DataBackup")
 
             Cursor.Current = Cursors.WaitCursor
-            AlexRunAudio(3)
+            SelreliaRunAudio(3)
 
             Me.Text = "TRANSFERING DATA TO DISK ON KEY...."
             Application.DoEvents()
@@ -288,7 +288,7 @@ sl0:        AlexGetDataInfo(GpsDataReceived)
                 Exit Sub
             End If
 
-            If hFileOpen <> 0 Then AlexCloseFile(hFileOpen)       'close the open file if any
+            If hFileOpen <> 0 Then SelreliaCloseFile(hFileOpen)       'close the open file if any
             hFileOpen = 0
 
             Par = Mid(ss, 1, 13)
@@ -355,8 +355,8 @@ usl0:       TabControl1.Update()
         Dim found As Boolean
         Dim str As String
 
-        AlexSetAppearance()
-        AlexSetCursor(btnInitMag.Location.X, 5)
+        SelreliaSetAppearance()
+        SelreliaSetCursor(btnInitMag.Location.X, 5)
         SensorPower = 0
         Contrast = 185
         Backlight = 255
@@ -373,7 +373,7 @@ usl0:       TabControl1.Update()
         ApplicationON = 1
 
         GpsDataReceived.BackFromSleep = 0
-        AlexSetSetupInfo(GpsDataReceived)
+        SelreliaSetSetupInfo(GpsDataReceived)
 
         bitmap = New Bitmap(PanelGraph.Size.Width, PanelGraph.Size.Height)
         grf = Graphics.FromImage(bitmap)
@@ -387,11 +387,11 @@ usl0:       TabControl1.Update()
         myKeyPadThread.Priority = ThreadPriority.Lowest
         myKeyPadThread.Start()
 
-        ' The event handle is stored in GpsDataReceived before AlexSetSetupInfo, so the next call
+        ' The event handle is stored in GpsDataReceived before SelreliaSetSetupInfo, so the next call
         ' passes it on.
         hEvent_UI_Measure = CreateEvent(1, False, False, "UI_Measure")
         GpsDataReceived.hUI_Measure = hEvent_UI_Measure
-        AlexSetSetupInfo(GpsDataReceived)
+        SelreliaSetSetupInfo(GpsDataReceived)
 
         myUI_MeasureThread.Priority = ThreadPriority.Lowest
 

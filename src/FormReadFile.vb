@@ -62,6 +62,6 @@ Public Class FormReadFile
     End Sub
 
     Private Sub FormReadFile_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        AlexSetCursor(510, 70)
+        SelreliaSetCursor(510, 70)
     End Sub
 End Class

@@ -1,0 +1,171 @@
+Imports System.Reflection
+
+''' <summary>
+''' Runs the program as Form1.Main starts it, on a UI thread of its own, in the handheld's folders,
+''' and works it as a user does: buttons, keypad codes through the Hotkey2Event FIFO, and answers
+''' to its message boxes and file dialogs.
+''' </summary>
+Public Class Handheld
+    Implements IDisposable
+
+    Public Const IniPath As String = "/DiskOnChip/Cmag/Cmag.ini"
+    Public Form As CesiumMag.Form1
+    Private ReadOnly uiThread As Thread
+
+    ''' <summary>Makes the handheld's folders empty and writes Cmag.ini (the shipped one when ini is Nothing).</summary>
+    Public Shared Sub Prepare(Optional ByVal ini As String = Nothing)
+        For Each folder As String In {"/TempMag Data", "/DiskOnChip/DataBackup", "/DiskOnChip/WP"}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+            Directory.CreateDirectory(folder)
+        Next
+        If Directory.Exists("/Hard Disk") Then Directory.Delete("/Hard Disk", True)
+        Directory.CreateDirectory("/DiskOnChip/Cmag")
+        If ini Is Nothing Then ini = File.ReadAllText(Path.Combine(Repo, "src/Cmag.ini"))
+        File.WriteAllText(IniPath, ini)
+    End Sub
+
+    Public Shared ReadOnly Property Repo As String
+        Get
+            Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../.."))
+        End Get
+    End Property
+
+    ''' <summary>The shipped Cmag.ini with the value of one of its lines replaced.</summary>
+    Public Shared Function IniWith(ByVal label As String, ByVal value As String) As String
+        Dim lines = File.ReadAllLines(Path.Combine(Repo, "src/Cmag.ini"))
+        For i As Integer = 0 To lines.Length - 1
+            If lines(i).StartsWith(label) Then lines(i) = lines(i).Substring(0, 14) & value
+        Next
+        Return String.Join(vbCrLf, lines) & vbCrLf
+    End Function
+
+    ''' <summary>Starts Form1.Main and waits for its window (or for the first box it shows).</summary>
+    Public Sub New(Optional ByVal ini As String = Nothing, Optional ByVal prepareFolders As Boolean = True)
+        If prepareFolders Then Prepare(ini)
+        uiThread = New Thread(AddressOf CesiumMag.Form1.Main)
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.IsBackground = True
+        uiThread.Start()
+        WaitUntil(Function()
+                      Form = Application.OpenForms.OfType(Of CesiumMag.Form1)().FirstOrDefault()
+                      Return Form IsNot Nothing AndAlso Form.IsHandleCreated
+                  End Function, "Form1 did not start")
+        ' a round trip through the message loop: the window is up, or Load shows a box
+        WaitUntil(Function() Dialog() IsNot Nothing OrElse Ui(Function() Form.Visible), "Form1 did not show")
+    End Sub
+
+    Public Shared Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String, Optional ByVal seconds As Integer = 20)
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not condition()
+            If Now > until Then Throw New TimeoutException(what)
+            Thread.Sleep(50)
+        End While
+    End Sub
+
+    ''' <summary>Runs f on the UI thread and returns its result.</summary>
+    Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
+        Return CType(Form.Invoke(f), T)
+    End Function
+
+    Public Sub Ui(ByVal a As Action)
+        Form.Invoke(a)
+    End Sub
+
+    ''' <summary>Clicks without waiting, so the handler may show a box that the test then answers.</summary>
+    Public Sub Press(ByVal name As String)
+        Dim b As Button = Member(Of Button)(name)
+        Form.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+    End Sub
+
+    ''' <summary>A key of the handheld's keypad: 1001 is F1 … 1006 is F6.</summary>
+    Public Shared Sub Key(ByVal code As Integer)
+        File.AppendAllText("Hotkey2Event", code & vbLf)
+    End Sub
+
+    ''' <summary>A field or control of Form1, whatever its access.</summary>
+    Public Function Member(Of T)(ByVal name As String) As T
+        Return CType([Get](Form, name), T)
+    End Function
+
+    Public Shared Function [Get](ByVal target As Object, ByVal name As String) As Object
+        Const Flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+        Dim t As Type = target.GetType()
+        While t IsNot Nothing
+            Dim p = t.GetProperty(name, Flags)
+            If p IsNot Nothing Then Return p.GetValue(target)
+            Dim f = t.GetField(name, Flags)
+            If f IsNot Nothing Then Return f.GetValue(target)
+            t = t.BaseType
+        End While
+        Throw New MissingMemberException(name)
+    End Function
+
+    Public Function Text(ByVal name As String) As String
+        Return Ui(Function() Member(Of Control)(name).Text)
+    End Function
+
+    Public Property Tab As Integer
+        Get
+            Return Ui(Function() Member(Of TabControl)("TabControl1").SelectedIndex)
+        End Get
+        Set(ByVal value As Integer)
+            Ui(Sub() Member(Of TabControl)("TabControl1").SelectedIndex = value)
+        End Set
+    End Property
+
+    ''' <summary>The box or dialog the program shows now, if any.</summary>
+    Public Shared Function Dialog() As Form
+        Return Application.OpenForms.Cast(Of Form)().LastOrDefault(
+            Function(f) f.Visible AndAlso (f.GetType().Name = "MessageBoxForm" OrElse f.GetType().Name.Contains("FileDialog")))
+    End Function
+
+    ''' <summary>Waits for a message box, clicks the named button and returns the box's message.</summary>
+    Public Shared Function Answer(ByVal button As String) As String
+        Dim box As Form = Nothing
+        WaitUntil(Function()
+                      box = Dialog()
+                      Return box IsNot Nothing AndAlso box.GetType().Name = "MessageBoxForm"
+                  End Function, "no message box to answer " & button)
+        Dim message As String = CStr([Get](box, "msgbox_text"))
+        Dim b As Button = CType([Get](box, "buttons"), Button()).First(Function(x) x IsNot Nothing AndAlso x.Text.Replace("&", "") = button)
+        box.Invoke(New MethodInvoker(AddressOf b.PerformClick))
+        WaitUntil(Function() Not box.Visible, "the box stayed open")
+        Return message
+    End Function
+
+    ''' <summary>Waits for a file dialog, types the file name into it and confirms.</summary>
+    Public Shared Sub ChooseFile(ByVal fileName As String)
+        Dim dialogForm As Form = Nothing
+        WaitUntil(Function()
+                      dialogForm = Dialog()
+                      Return dialogForm IsNot Nothing AndAlso dialogForm.GetType().Name <> "MessageBoxForm"
+                  End Function, "no file dialog")
+        dialogForm.Invoke(New MethodInvoker(
+            Sub()
+                Dim all = Descendants(dialogForm)
+                all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = fileName
+                all.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+            End Sub))
+        WaitUntil(Function() Not dialogForm.Visible, "the file dialog stayed open")
+    End Sub
+
+    Private Shared Function Descendants(ByVal c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child)
+            all.AddRange(Descendants(child))
+        Next
+        Return all
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        While Dialog() IsNot Nothing
+            Dim d = Dialog()
+            d.Invoke(New MethodInvoker(AddressOf d.Close))
+            Thread.Sleep(100)
+        End While
+        If Form IsNot Nothing AndAlso Form.IsHandleCreated Then Form.BeginInvoke(New MethodInvoker(AddressOf Form.Close))
+        uiThread.Join(20000)
+        Thread.Sleep(600)
+    End Sub
+End Class
