@@ -62,6 +62,15 @@ Public Class Handheld
         End While
     End Sub
 
+    ''' <summary>Asserts that f comes to give expected within a few seconds.</summary>
+    Public Shared Sub Eventually(Of T)(ByVal expected As T, ByVal f As Func(Of T))
+        Dim until As Date = Now.AddSeconds(10)
+        While Not Equals(f(), expected) AndAlso Now < until
+            Thread.Sleep(50)
+        End While
+        Assert.Equal(expected, f())
+    End Sub
+
     ''' <summary>Runs f on the UI thread and returns its result.</summary>
     Public Function Ui(Of T)(ByVal f As Func(Of T)) As T
         Return CType(Form.Invoke(f), T)

@@ -14,8 +14,7 @@ Public Class StartTests
     Public Sub UnreadableSettingsGiveTheDefaultsAfterOK()
         Using app As New Handheld(Handheld.IniWith("Mode:", "x").Replace("Survay name:  Fentetix Survey", "Survay name:  Broken"))
             Assert.StartsWith("Parameter Load ERROR", Handheld.Answer("OK"))
-            Handheld.WaitUntil(Function() app.Form.Visible, "no window")
-            Assert.Equal("Fentetix Survey", app.Text("txtSurvayName"))
+            Handheld.Eventually("Fentetix Survey", Function() app.Text("txtSurvayName"))
             Assert.Equal("Search/BaseS", app.Text("ComboBoxMode"))
         End Using
     End Sub
