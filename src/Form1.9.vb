@@ -243,7 +243,7 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
 
         Par = Mid(ss, 1, 13)
 
-        If Par Like "\TempMag Data" Then
+        If Par Like "\TempMag Data" Or Par Like "/TempMag Data" Then
             ' "\TempMag Data" is 13 characters, so the copy keeps the rest of the path. For
             ' example, "\TempMag Data\s1.dat" becomes "\DiskOnChip\DataBackup\s1.dat".
             filenameFlash = "\DiskOnChip\DataBackup" + Mid(DataStoragePath, 14, pathLength - 13)

@@ -9,6 +9,7 @@
 #include <errno.h>
 #include <fcntl.h>
 #include <poll.h>
+#include <pthread.h>
 #include <stdint.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -23,7 +24,7 @@
 #define WAIT_TIMEOUT 0x102
 #define EVENT_BASE 0x10000
 #define PROCESS_BASE 0x20000
-#define MAX_HANDLES 64
+#define MAX_HANDLES 256
 #define MAX_FDS 1024
 
 typedef struct {
@@ -43,6 +44,7 @@ typedef struct {
 static EVENT events[MAX_HANDLES];
 static pid_t processes[MAX_HANDLES];
 static int readTimeout[MAX_FDS];
+static pthread_mutex_t tableLock = PTHREAD_MUTEX_INITIALIZER;
 
 static long long nowMs(void)
 {
@@ -80,9 +82,12 @@ static void hostPath(const char *ce, char *out, size_t size)
 intptr_t CreateEvent(int security, int manualReset, int initialState, const char *name)
 {
     int i;
+    pthread_mutex_lock(&tableLock);
     for (i = 0; i < MAX_HANDLES && events[i].used; i++) ;
+    if (i < MAX_HANDLES) events[i].used = 1;
+    pthread_mutex_unlock(&tableLock);
     if (i == MAX_HANDLES) return 0;
-    memset(&events[i], 0, sizeof(EVENT));
+    events[i].len = events[i].data = 0;
     events[i].readFd = events[i].writeFd = -1;
     if (name && *name) {
         mkfifo(name, 0666);
@@ -90,7 +95,6 @@ intptr_t CreateEvent(int security, int manualReset, int initialState, const char
         /* our own writer keeps the FIFO from reporting end-of-file between presses */
         events[i].writeFd = open(name, O_WRONLY | O_NONBLOCK);
     }
-    events[i].used = 1;
     return EVENT_BASE + i;
 }
 
@@ -124,7 +128,8 @@ static int waitEvent(EVENT *ev, int ms)
     for (;;) {
         if (takeLine(ev)) return WAIT_OBJECT_0;
         long long left = ms < 0 ? -1 : deadline - nowMs();
-        if (ev->readFd < 0 || (ms >= 0 && left < 0)) return WAIT_TIMEOUT;
+        if (ms >= 0 && left < 0) left = 0;
+        if (ev->readFd < 0) return WAIT_TIMEOUT;
         struct pollfd p = { ev->readFd, POLLIN, 0 };
         if (poll(&p, 1, (int)left) <= 0) {
             if (ms >= 0) return WAIT_TIMEOUT;
@@ -150,10 +155,13 @@ int CreateProcess(const char *image, const char *cmdLine, void *pa, void *ta, in
     int i;
     hostPath(image, path, sizeof path);
     if (access(path, X_OK) != 0) return 0;
+    pthread_mutex_lock(&tableLock);
     for (i = 0; i < MAX_HANDLES && processes[i]; i++) ;
+    if (i < MAX_HANDLES) processes[i] = -1;
+    pthread_mutex_unlock(&tableLock);
     if (i == MAX_HANDLES) return 0;
     pid_t pid = fork();
-    if (pid < 0) return 0;
+    if (pid < 0) { processes[i] = 0; return 0; }
     if (pid == 0) {
         execl(path, path, (char *)NULL);
         _exit(127);

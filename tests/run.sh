@@ -1,11 +1,10 @@
 #!/usr/bin/env bash
 # Builds everything and runs all tests: xunit's console runner under Mono, in an Xvfb display,
-# from the working folder tests/run (the keypad FIFO and the COM2/COM11 links live there).
+# in the test assembly's folder (the runner's working folder: the keypad FIFO and the COM2/COM11
+# links live there).
 set -e
 top=$(cd "$(dirname "$0")/.." && pwd)
 dotnet build -nologo -v q "$top/tests/CesiumMag.Tests/CesiumMag.Tests.vbproj"
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
-mkdir -p "$top/tests/run"
-cd "$top/tests/run"
 MONO_IOMAP=all xvfb-run -a -s "-screen 0 1024x768x24" mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     "$top/tests/CesiumMag.Tests/bin/Debug/net48/CesiumMag.Tests.dll" -noshadow -parallel none "$@"

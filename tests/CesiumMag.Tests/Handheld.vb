@@ -18,7 +18,9 @@ Public Class Handheld
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
             Directory.CreateDirectory(folder)
         Next
-        If Directory.Exists("/Hard Disk") Then Directory.Delete("/Hard Disk", True)
+        For Each folder As String In {"/Hard Disk", "/Windows"}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
         Directory.CreateDirectory("/DiskOnChip/Cmag")
         If ini Is Nothing Then ini = File.ReadAllText(Path.Combine(Repo, "src/Cmag.ini"))
         File.WriteAllText(IniPath, ini)
@@ -39,15 +41,20 @@ Public Class Handheld
         Return String.Join(vbCrLf, lines) & vbCrLf
     End Function
 
-    ''' <summary>Starts Form1.Main and waits for its window (or for the first box it shows).</summary>
-    Public Sub New(Optional ByVal ini As String = Nothing, Optional ByVal prepareFolders As Boolean = True)
+    ''' <summary>
+    ''' Starts the program as Form1.Main does and waits for its window (or for the first box it
+    ''' shows). Only withSplash runs Main itself: its splash runs a second UI thread, and fontconfig
+    ''' under libgdiplus is not safe for two at once, so the other tests run Main's Application.Run
+    ''' alone.
+    ''' </summary>
+    Public Sub New(Optional ByVal ini As String = Nothing, Optional ByVal prepareFolders As Boolean = True, Optional ByVal withSplash As Boolean = False)
         If prepareFolders Then Prepare(ini)
-        uiThread = New Thread(AddressOf CesiumMag.Form1.Main)
+        uiThread = If(withSplash, New Thread(AddressOf CesiumMag.Form1.Main), New Thread(Sub() Application.Run(New CesiumMag.Form1())))
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.IsBackground = True
         uiThread.Start()
         WaitUntil(Function()
-                      Form = Application.OpenForms.OfType(Of CesiumMag.Form1)().FirstOrDefault()
+                      Form = Application.OpenForms.OfType(Of CesiumMag.Form1)().LastOrDefault()
                       Return Form IsNot Nothing AndAlso Form.IsHandleCreated
                   End Function, "Form1 did not start")
         ' a round trip through the message loop: the window is up, or Load shows a box
@@ -88,8 +95,32 @@ Public Class Handheld
 
     ''' <summary>A key of the handheld's keypad: 1001 is F1 … 1006 is F6.</summary>
     Public Shared Sub Key(ByVal code As Integer)
-        File.AppendAllText("Hotkey2Event", code & vbLf)
+        Using fifo As New FileStream("Hotkey2Event", FileMode.Open, FileAccess.Write)
+            Dim bytes = System.Text.Encoding.ASCII.GetBytes(code & vbLf)
+            fifo.Write(bytes, 0, bytes.Length)
+        End Using
     End Sub
+
+    ''' <summary>A tap on a control: its MouseDown with the given button at x, y.</summary>
+    Public Sub Tap(ByVal control As Control, ByVal button As MouseButtons, Optional ByVal x As Integer = 1, Optional ByVal y As Integer = 1)
+        Dim onMouseDown = GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+        control.BeginInvoke(New MethodInvoker(Sub() onMouseDown.Invoke(control, {New MouseEventArgs(button, 1, x, y, 0)})))
+    End Sub
+
+    ''' <summary>Clicks a button of any open window without waiting for its handler.</summary>
+    Public Shared Sub Click(ByVal b As Button)
+        b.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+    End Sub
+
+    ''' <summary>Waits for a window of type T that the program opened.</summary>
+    Public Shared Function Window(Of T As Form)() As T
+        Dim w As T = Nothing
+        WaitUntil(Function()
+                      w = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                      Return w IsNot Nothing
+                  End Function, "no " & GetType(T).Name)
+        Return w
+    End Function
 
     ''' <summary>A field or control of Form1, whatever its access.</summary>
     Public Function Member(Of T)(ByVal name As String) As T
@@ -113,6 +144,10 @@ Public Class Handheld
         Return Ui(Function() Member(Of Control)(name).Text)
     End Function
 
+    Public Sub SetText(ByVal name As String, ByVal value As String)
+        Ui(Sub() Member(Of Control)(name).Text = value)
+    End Sub
+
     Public Property Tab As Integer
         Get
             Return Ui(Function() Member(Of TabControl)("TabControl1").SelectedIndex)
@@ -125,7 +160,7 @@ Public Class Handheld
     ''' <summary>The box or dialog the program shows now, if any.</summary>
     Public Shared Function Dialog() As Form
         Return Application.OpenForms.Cast(Of Form)().LastOrDefault(
-            Function(f) f.Visible AndAlso (f.GetType().Name = "MessageBoxForm" OrElse f.GetType().Name.Contains("FileDialog")))
+            Function(f) f.Visible AndAlso {"MessageBoxForm", "DialogForm"}.Contains(f.GetType().Name))
     End Function
 
     ''' <summary>Waits for a message box, clicks the named button and returns the box's message.</summary>
@@ -148,14 +183,17 @@ Public Class Handheld
         WaitUntil(Function()
                       dialogForm = Dialog()
                       Return dialogForm IsNot Nothing AndAlso dialogForm.GetType().Name <> "MessageBoxForm"
-                  End Function, "no file dialog")
+                  End Function, "no file dialog: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & "/" & f.Visible & "/" & f.Text)))
+        Dim confirm As Button = Nothing
         dialogForm.Invoke(New MethodInvoker(
             Sub()
                 Dim all = Descendants(dialogForm)
                 all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = fileName
-                all.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+                confirm = all.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", "")))
             End Sub))
-        WaitUntil(Function() Not dialogForm.Visible, "the file dialog stayed open")
+        Click(confirm)
+        ' an existing file is confirmed in a box of its own, which the test answers
+        WaitUntil(Function() Not dialogForm.Visible OrElse Dialog() IsNot dialogForm, "the file dialog stayed open")
     End Sub
 
     Private Shared Function Descendants(ByVal c As Control) As List(Of Control)
@@ -168,13 +206,15 @@ Public Class Handheld
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        While Dialog() IsNot Nothing
-            Dim d = Dialog()
-            d.Invoke(New MethodInvoker(AddressOf d.Close))
-            Thread.Sleep(100)
-        End While
-        If Form IsNot Nothing AndAlso Form.IsHandleCreated Then Form.BeginInvoke(New MethodInvoker(AddressOf Form.Close))
-        uiThread.Join(20000)
+        For Each other As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
+            If other IsNot Form AndAlso Not other.IsDisposed Then other.Invoke(New MethodInvoker(AddressOf other.Close))
+        Next
+        If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.BeginInvoke(New MethodInvoker(AddressOf Form.Close))
+        If Not uiThread.Join(20000) Then Throw New TimeoutException("Form1 did not close")
         Thread.Sleep(600)
+        ' the closed window's fonts and bitmaps are freed now, while no UI thread draws: libgdiplus
+        ' is not safe to use from the finalizer and a UI thread at once
+        GC.Collect()
+        GC.WaitForPendingFinalizers()
     End Sub
 End Class

@@ -3,7 +3,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartLoadsTheSettingsFileIntoTheSixTabs()
-        Using app As New Handheld(Handheld.IniWith("Survay name:", "North Claim"))
+        Using app As New Handheld(Handheld.IniWith("Survay name:", "North Claim"), withSplash:=True)
             Assert.Equal(6, app.Ui(Function() app.Member(Of TabControl)("TabControl1").TabCount))
             Assert.Equal("North Claim", app.Text("txtSurvayName"))
             Assert.Equal("10", app.Text("ComboBoxReadTime"))
