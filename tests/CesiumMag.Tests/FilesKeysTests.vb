@@ -94,6 +94,23 @@ Public Class FilesKeysTests
     End Sub
 
     <Fact>
+    Public Sub OpenDataFileIsRefusedWhenTheDramIsFull()
+        Using app As New Handheld()
+            Process.Start("mount", "-t tmpfs -o size=16k tmpfs ""/TempMag Data""").WaitForExit()
+            Try
+                app.Tab = 1
+                Handheld.Key(1003)
+                Assert.StartsWith("If Auto Data Backup not enabled", Handheld.Answer("OK"))
+                Thread.Sleep(500)
+                Assert.Null(Handheld.Dialog())
+                Assert.Null(app.Member(Of String)("DataStoragePath"))
+            Finally
+                Process.Start("umount", """/TempMag Data""").WaitForExit()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ContrastTapsStepByFiveWithinTwentyAndTwoHundredFifty()
         Using app As New Handheld()
             Dim logo As PictureBox = app.Member(Of PictureBox)("PictureBox1")
