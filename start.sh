@@ -14,5 +14,5 @@ for f in "$@"; do files+=("$(realpath "$f")"); done
 cd "$top/run"
 "$out/devices" "${files[@]}" &
 devices=$!
-trap 'kill $devices' EXIT
+trap 'kill $devices; wait $devices' EXIT
 MONO_IOMAP=all mono "$out/CesiumMag.exe"

@@ -384,6 +384,11 @@ usl0:       TabControl1.Update()
         grfTrace.FillRectangle(New SolidBrush(Color.Cyan), 0, 0, Me.Size.Width, Me.Size.Height)
         TraceScale = 1
 
+        ' Mono runs Control.Invoke on the calling thread while the control has no window yet, so
+        ' the keypad thread's targets get their windows here, on the UI thread.
+        For Each target As Control In New Control() {btnMeasure, TabControl1, btnInitMag, btnStartGPS, btnEnterNotes, btnGraphicRecall, btnPPS, btnOpenDataFile, btnNavThreshold, btnTextReader, btnSaveNewSetup, BtnWpMode, btnGridSet}
+            Dim window As IntPtr = target.Handle
+        Next
         myKeyPadThread.Priority = ThreadPriority.Lowest
         myKeyPadThread.Start()
 
