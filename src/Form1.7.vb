@@ -413,9 +413,11 @@ MeasureCommon:
             ReadAllSensors()
 
         Else
-            ' No new data from the thread means nothing to show, so the handler exits at once.
+            ' No new data from the thread means nothing to show, so the handler exits at once and,
+            ' while the thread runs, polls again on the next tick.
             Dim n As Integer = SelreliaCheckDataReadyForUI()
             If n = 0 Then
+                If GpsDataReceived.MeasureThreadAlive = 1 Then TimerMeasur.Enabled = True
                 GoTo MeasurDone
             End If
             If Not ReadAllSensors() Then

@@ -32,11 +32,13 @@ Public Class Handheld
         End Get
     End Property
 
-    ''' <summary>The shipped Cmag.ini with the value of one of its lines replaced.</summary>
-    Public Shared Function IniWith(ByVal label As String, ByVal value As String) As String
+    ''' <summary>The shipped Cmag.ini with the values of some of its lines replaced: label, value, label, value…</summary>
+    Public Shared Function IniWith(ParamArray ByVal labelsAndValues As String()) As String
         Dim lines = File.ReadAllLines(Path.Combine(Repo, "src/Cmag.ini"))
         For i As Integer = 0 To lines.Length - 1
-            If lines(i).StartsWith(label) Then lines(i) = lines(i).Substring(0, 14) & value
+            For j As Integer = 0 To labelsAndValues.Length - 1 Step 2
+                If lines(i).StartsWith(labelsAndValues(j)) Then lines(i) = lines(i).Substring(0, 14) & labelsAndValues(j + 1)
+            Next
         Next
         Return String.Join(vbCrLf, lines) & vbCrLf
     End Function
