@@ -98,7 +98,8 @@ Partial Public Class Form1
 
         '********************************************************
     End Sub
-    Private Sub CheckBoxMapNav_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxMapNav.CheckStateChanged
+    ' Mono raises only CheckedChanged when code sets Checked, so these handlers take both events.
+    Private Sub CheckBoxMapNav_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxMapNav.CheckStateChanged, CheckBoxMapNav.CheckedChanged
         If CheckBoxMapNav.CheckState = CheckState.Checked Then
 
             ' Turning navigation on also checks CheckBoxUsingGPS, whose handler disables Panel3.
@@ -145,7 +146,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub CheckBoxUsingGPS_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxUsingGPS.CheckStateChanged
+    Private Sub CheckBoxUsingGPS_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxUsingGPS.CheckStateChanged, CheckBoxUsingGPS.CheckedChanged
         If CheckBoxUsingGPS.CheckState = CheckState.Checked Then
 
 

@@ -120,7 +120,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CheckBoxExtGPS_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxExtGPS.CheckStateChanged
+    Private Sub CheckBoxExtGPS_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBoxExtGPS.CheckStateChanged, CheckBoxExtGPS.CheckedChanged
 
         ' The title shows which GPS is in use. The baud choice applies only to the external
         ' receiver, so it is disabled otherwise.

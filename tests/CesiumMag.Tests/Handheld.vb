@@ -212,7 +212,7 @@ Public Class Handheld
             If other IsNot Form AndAlso Not other.IsDisposed Then other.Invoke(New MethodInvoker(AddressOf other.Close))
         Next
         If Form IsNot Nothing AndAlso Not Form.IsDisposed Then Form.BeginInvoke(New MethodInvoker(AddressOf Form.Close))
-        If Not uiThread.Join(20000) Then Throw New TimeoutException("Form1 did not close")
+        If Not uiThread.Join(20000) Then Throw New TimeoutException("Form1 did not close: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & "/" & f.Visible)))
         Thread.Sleep(600)
         ' the closed window's fonts and bitmaps are freed now, while no UI thread draws: libgdiplus
         ' is not safe to use from the finalizer and a UI thread at once

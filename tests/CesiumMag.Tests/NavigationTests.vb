@@ -1,0 +1,119 @@
+''' <summary>Jobs 18-23: waypoints, map registry and map, courses and steering.</summary>
+Public Class NavigationTests
+
+    ' The CN Tower, published at 43°38'33.24"N 79°23'13.7"W, UTM zone 17, 630084 m E, 4833438 m N.
+    Private Const TowerLat As Double = 43.6425667, TowerLon As Double = -79.3871389
+    Private Shared ReadOnly Readings As String() = {"57001.250"}
+
+    ''' <summary>A GGA fix at lat, lon (decimal degrees), as a receiver sends it.</summary>
+    Private Shared Function Fix(ByVal lat As Double, ByVal lon As Double) As String
+        Dim body = String.Format(Globalization.CultureInfo.InvariantCulture, "GPGGA,120000.00,{0:00}{1:00.00000},{2},{3:000}{4:00.00000},{5},1,08,0.9,76.0,M,-35.0,M,,",
+                                 Math.Floor(Math.Abs(lat)), (Math.Abs(lat) - Math.Floor(Math.Abs(lat))) * 60, If(lat < 0, "S", "N"),
+                                 Math.Floor(Math.Abs(lon)), (Math.Abs(lon) - Math.Floor(Math.Abs(lon))) * 60, If(lon < 0, "W", "E"))
+        Dim sum As Integer = 0
+        For Each c As Char In body
+            sum = sum Xor AscW(c)
+        Next
+        Return "$" & body & "*" & sum.ToString("X2")
+    End Function
+
+    ''' <summary>Metres north and east of the tower, in degrees.</summary>
+    Private Shared Function Near(ByVal north As Double, ByVal east As Double) As String()
+        Return {Fix(TowerLat + north / 111132.0, TowerLon + east / (111320.0 * Math.Cos(TowerLat * Math.PI / 180)))}
+    End Function
+
+    ''' <summary>Writes a waypoint file, a map registry (corner 630000 E, 4833500 N, 1 m a pixel) and a blank map.</summary>
+    Private Shared Sub MakeMapFiles()
+        File.WriteAllLines("/DiskOnChip/WP/tower.wpt", {"Fentetix Wp File", "CN Tower", "Waypoints:2", TowerLat & "," & TowerLon, "43.6430,-79.3850"})
+        File.WriteAllLines("/DiskOnChip/WP/tower.txt", {"Fentetix Map Registry", "CN Tower block", "UTM zone 17", "SizeX:630", "SizeY:203", "COORD UTM",
+                                                         "TopLeftEasting:630000", "TopLeftNorthing:4833500", "ResX:-1", "ResY:1"})
+        File.WriteAllLines("/DiskOnChip/WP/other.txt", {"Some text"})
+        Using blank As New Bitmap(630, 203)
+            Using g = Graphics.FromImage(blank)
+                g.Clear(Color.White)
+            End Using
+            blank.Save("/DiskOnChip/WP/tower.bmp", Imaging.ImageFormat.Bmp)
+        End Using
+    End Sub
+
+    Private Shared Sub LoadMap(ByVal app As Handheld)
+        app.Tab = 1
+        For Each pick In {"btnOpenWpFile:/DiskOnChip/WP/tower.wpt", "btnOpenMapInfo:/DiskOnChip/WP/tower.txt", "btnOpenMapFile:/DiskOnChip/WP/tower.bmp"}
+            Dim parts = pick.Split(":"c)
+            Handheld.Click(app.Member(Of Button)(parts(0)))
+            Handheld.ChooseFile(parts(1))
+        Next
+        Handheld.WaitUntil(Function() app.Member(Of Bitmap)("MAP") IsNot Nothing, "no map")
+    End Sub
+
+    Private Shared Function Pixel(ByVal app As Handheld, ByVal x As Integer, ByVal y As Integer) As Integer
+        Return app.Ui(Function() app.Member(Of Bitmap)("MAP").GetPixel(x, y).ToArgb())
+    End Function
+
+    Private Shared Function Gps(ByVal app As Handheld, ByVal field As String) As Double
+        Return CDbl(Handheld.Get(app.Member(Of Object)("GpsDataReceived"), field))
+    End Function
+
+    Private Shared Sub StartGps(ByVal app As Handheld)
+        app.Tab = 4
+        Handheld.Key(1002)
+        Handheld.WaitUntil(Function() app.Text("txtBoxLat") <> "", "no fix")
+        app.Tab = 2
+    End Sub
+
+    <Fact>
+    Public Sub MapShowsEachWaypointAtThePixelOfItsUtmPosition()
+        Using app As New Handheld()
+            MakeMapFiles()
+            app.Tab = 1
+            Handheld.Click(app.Member(Of Button)("btnOpenWpFile"))
+            Handheld.ChooseFile("/DiskOnChip/WP/other.txt")
+            Assert.Equal("This is not Wp File", Handheld.Answer("OK"))
+            Handheld.Click(app.Member(Of Button)("btnOpenMapInfo"))
+            Handheld.ChooseFile("/DiskOnChip/WP/other.txt")
+            Assert.Equal("This is not Map Registry File", Handheld.Answer("OK"))
+            LoadMap(app)
+            ' 630084 E, 4833438 N lies 84 px right of and 62 px below the corner
+            Assert.Equal(Color.Cyan.ToArgb(), Pixel(app, 84, 62))
+            Assert.Equal(Color.White.ToArgb(), Pixel(app, 84, 75))
+            Assert.Equal(Color.White.ToArgb(), Pixel(app, 100, 62))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RightTapOrWaypointKeysSetACourse()
+        Using dev As New Devices(Readings, Near(0, 0)), app As New Handheld()
+            MakeMapFiles()
+            LoadMap(app)
+            app.Tab = 2
+            app.Tap(app.Member(Of PictureBox)("PictureBoxMap"), MouseButtons.Right, 284, 61)
+            Assert.Equal("GPS Not Initialized", Handheld.Answer("OK"))
+            StartGps(app)
+            app.Tap(app.Member(Of PictureBox)("PictureBoxMap"), MouseButtons.Right, 284, 61)
+            Assert.Equal("Keep this course?", Handheld.Answer("No"))
+            Handheld.Eventually(500.0, Function() Gps(app, "lat1"))
+            Assert.Equal(Color.White.ToArgb(), Pixel(app, 184, 61))
+            app.Tap(app.Member(Of PictureBox)("PictureBoxMap"), MouseButtons.Right, 284, 61)
+            Handheld.Answer("Yes")
+            Assert.Equal(Color.Orange.ToArgb(), Pixel(app, 184, 61))
+            Assert.InRange(Gps(app, "lat1"), TowerLat - 0.0001, TowerLat + 0.0001)
+            ' 200 m east of the tower
+            Assert.InRange(Gps(app, "lat2"), TowerLat - 0.0001, TowerLat + 0.0001)
+            Assert.InRange(Gps(app, "lon2"), TowerLon + 200 / 80600.0 - 0.0001, TowerLon + 200 / 80600.0 + 0.0001)
+
+            Handheld.Key(1005)
+            Handheld.Eventually("WpModeON", Function() app.Text("BtnWpMode"))
+            Handheld.Key(1008)
+            Dim wpXY = CType(GetType(CesiumMag.Form1).Assembly.GetType("CesiumMag.Module2").GetField("wpXY").GetValue(Nothing), Integer())
+            Handheld.Eventually(Color.Red.ToArgb(), Function() Pixel(app, wpXY(2), wpXY(3)))
+            Handheld.Key(1007)
+            Handheld.Eventually(Color.Red.ToArgb(), Function() Pixel(app, 84, 61))
+            Handheld.Key(1009)
+            Assert.Equal("Keep this course?", Handheld.Answer("Yes"))
+            Assert.InRange(Gps(app, "lat2"), TowerLat - 0.0001, TowerLat + 0.0001)
+            Assert.InRange(Gps(app, "lon2"), TowerLon - 0.0001, TowerLon + 0.0001)
+            Handheld.Eventually("WpModeOFF", Function() app.Text("BtnWpMode"))
+        End Using
+    End Sub
+
+End Class
