@@ -26,7 +26,7 @@ Namespace ImageEditor
                     For x As Integer = 0 To width - 1
                         Dim c As Color = picture.GetPixel(x, y)
                         If bits = 16 Then
-                            Dim v As Integer = ((c.R >> 3) << 10) Or ((c.G >> 3) << 5) Or (c.B >> 3)
+                            Dim v As Integer = ((CInt(c.R) >> 3) << 10) Or ((CInt(c.G) >> 3) << 5) Or (CInt(c.B) >> 3)
                             row(x * 2) = CByte(v And &HFF) : row(x * 2 + 1) = CByte(v >> 8)
                         Else
                             row(x * 3) = c.B : row(x * 3 + 1) = c.G : row(x * 3 + 2) = c.R

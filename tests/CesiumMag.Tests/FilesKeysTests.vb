@@ -57,7 +57,8 @@ Public Class FilesKeysTests
 
     <Fact>
     Public Sub LineAndStationButtonsStepByTheIncrementAndAnEmptyBoxIsZero()
-        Using app As New Handheld()
+        ' with GPS on, the line and station panel is disabled
+        Using app As New Handheld(Handheld.IniWith("Map nav:", "False", "GPS:", "False"))
             app.Tab = 1
             app.SetText("tboxLine", "10") : app.SetText("tboxLineInc", "2.5")
             app.Ui(Sub() app.Member(Of Button)("btnLineUP").PerformClick())

@@ -208,6 +208,8 @@ Public Class Handheld
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        ' a key still in the FIFO goes to this window's keypad thread, not to the next test's
+        Thread.Sleep(600)
         For Each other As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             If other IsNot Form AndAlso Not other.IsDisposed Then other.Invoke(New MethodInvoker(AddressOf other.Close))
         Next

@@ -50,6 +50,11 @@ Public Class NavigationTests
         Return app.Ui(Function() app.Member(Of Bitmap)("MAP").GetPixel(x, y).ToArgb())
     End Function
 
+    ''' <summary>Whether the position dot, in the colour given, is drawn within 2 px of x, y.</summary>
+    Private Shared Function Dot(ByVal app As Handheld, ByVal x As Integer, ByVal y As Integer, ByVal colour As Color) As Boolean
+        Return Enumerable.Range(x - 2, 5).Any(Function(i) Enumerable.Range(y - 2, 5).Any(Function(j) Pixel(app, i, j) = colour.ToArgb()))
+    End Function
+
     Private Shared Function Gps(ByVal app As Handheld, ByVal field As String) As Double
         Return CDbl(Handheld.Get(app.Member(Of Object)("GpsDataReceived"), field))
     End Function
@@ -113,6 +118,112 @@ Public Class NavigationTests
             Assert.InRange(Gps(app, "lat2"), TowerLat - 0.0001, TowerLat + 0.0001)
             Assert.InRange(Gps(app, "lon2"), TowerLon - 0.0001, TowerLon + 0.0001)
             Handheld.Eventually("WpModeOFF", Function() app.Text("BtnWpMode"))
+        End Using
+    End Sub
+
+    ''' <summary>Loads the map, starts the GPS at the tower and sets a course 200 m east; the device is left running.</summary>
+    Private Shared Function CourseEast(ByVal app As Handheld) As Devices
+        MakeMapFiles()
+        Dim dev As New Devices(Readings, Near(0, 0))
+        LoadMap(app)
+        StartGps(app)
+        app.Tap(app.Member(Of PictureBox)("PictureBoxMap"), MouseButtons.Right, 284, 61)
+        Handheld.Answer("Yes")
+        Return dev
+    End Function
+
+    ''' <summary>Measures with the GPS at lat, lon until the view shows the arrow named, then stops.</summary>
+    Private Shared Function MeasureAt(ByVal app As Handheld, ByRef dev As Devices, ByVal lat As Double, ByVal lon As Double, ByVal arrow As String) As String
+        dev.Dispose()
+        dev = New Devices(Readings, {Fix(lat, lon)})
+        Handheld.Key(1006)
+        Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of PictureBox)(arrow).Visible))
+        Dim title = app.Ui(Function() app.Form.Text)
+        Handheld.Key(1006)
+        Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+        Return title
+    End Function
+
+    <Fact>
+    Public Sub SteeringShowsTheWayToTheWaypointWhileMeasuring()
+        Using app As New Handheld()
+            Dim dev = CourseEast(app)
+            Dim lat1 = Gps(app, "lat1"), lon1 = Gps(app, "lon1"), lat2 = Gps(app, "lat2"), lon2 = Gps(app, "lon2")
+            ' 5 m left of the course, a quarter of the way
+            Dim title = MeasureAt(app, dev, lat1 + (lat2 - lat1) / 4 + 5 / 111132.0, lon1 + (lon2 - lon1) / 4, "pbTurnRight")
+            Assert.Matches("DTWp: 1[45]\dm", title)
+            Assert.False(app.Ui(Function() app.Member(Of PictureBox)("pbStraightUp").Visible))
+            Assert.True(Dot(app, 134, 56, Color.Cyan))
+            MeasureAt(app, dev, lat2, lon2, "pbArrived")
+            MeasureAt(app, dev, lat2, lon2 + 30 / 80600.0, "pbReversed")
+            app.Tab = 3
+            dev.Dispose()
+            dev = New Devices(Readings, {Fix(lat1 + (lat2 - lat1) / 4 - 5 / 111132.0, lon1 + (lon2 - lon1) / 4)})
+            Handheld.Key(1006)
+            Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of PictureBox)("pbTurnLeftg").Visible))
+            Handheld.Key(1006)
+            Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+            dev.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NavigationSetupTakesEffectOnTheNextMeasurement()
+        Using app As New Handheld()
+            Dim dev = CourseEast(app)
+            Dim lat1 = Gps(app, "lat1"), lon1 = Gps(app, "lon1"), lat2 = Gps(app, "lat2"), lon2 = Gps(app, "lon2")
+            Handheld.Key(1003)
+            Dim setup = Handheld.Window(Of CesiumMag.FormNavKey)()
+            setup.Invoke(New MethodInvoker(Sub()
+                                               CType(Handheld.Get(setup, "txtNavThreshold"), TextBox).Text = "10"
+                                               CType(Handheld.Get(setup, "ComboBoxColor"), ComboBox).SelectedIndex = 2
+                                           End Sub))
+            Assert.Equal(Color.Cyan.ToArgb(), app.Member(Of Pen)("myPen6").Color.ToArgb())
+            MeasureAt(app, dev, lat1 + (lat2 - lat1) / 4 + 5 / 111132.0, lon1 + (lon2 - lon1) / 4, "pbStraightUp")
+            Assert.Equal(Color.Red.ToArgb(), app.Member(Of Pen)("myPen6").Color.ToArgb())
+            Assert.True(Dot(app, 134, 56, Color.Red))
+            setup.Invoke(New MethodInvoker(Sub() CType(Handheld.Get(setup, "CheckBoxNavONLY"), CheckBox).Checked = True))
+            app.SetText("lblNumH1", "")
+            Handheld.Key(1006)
+            Handheld.WaitUntil(Function() app.Ui(Function() app.Form.Text).Contains("DTWp"), "no navigation")
+            Thread.Sleep(500)
+            Assert.Equal("", app.Text("lblNumH1"))
+            Handheld.Key(1006)
+            Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+            dev.Dispose()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SavedMapIsTheMapAsShown()
+        Using app As New Handheld()
+            MakeMapFiles()
+            LoadMap(app)
+            app.Tab = 2
+            Handheld.Click(app.Member(Of Button)("btnFileMeasureMap"))
+            Handheld.ChooseFile("/DiskOnChip/WP/saved.bmp")
+            Handheld.WaitUntil(Function() File.Exists("/DiskOnChip/WP/saved.bmp") AndAlso New FileInfo("/DiskOnChip/WP/saved.bmp").Length = 54 + 630 * 2 * 203, "no map saved")
+            Dim bmp = File.ReadAllBytes("/DiskOnChip/WP/saved.bmp")
+            Assert.Equal("BM", System.Text.Encoding.ASCII.GetString(bmp, 0, 2))
+            Assert.Equal(630, BitConverter.ToInt32(bmp, 18))
+            Assert.Equal(203, BitConverter.ToInt32(bmp, 22))
+            Assert.Equal(16, BitConverter.ToInt16(bmp, 28))
+            ' rows run bottom-up; the tower's waypoint dot is cyan, 0x03FF in 5-5-5
+            Assert.Equal(&H3FF, CInt(BitConverter.ToUInt16(bmp, 54 + (202 - 61) * 1260 + 84 * 2)))
+            Assert.Equal(&H7FFF, CInt(BitConverter.ToUInt16(bmp, 54 + (202 - 61) * 1260 + 300 * 2)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PointerOverTheMapShowsItsEastingAndNorthing()
+        Using app As New Handheld()
+            MakeMapFiles()
+            LoadMap(app)
+            app.Tab = 2
+            Dim map = app.Member(Of PictureBox)("PictureBoxMap")
+            Dim onMouseMove = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            app.Ui(Sub() onMouseMove.Invoke(map, {New MouseEventArgs(MouseButtons.None, 0, 84, 61, 0)}))
+            Assert.Equal("Easting: 630084.00     Northing: 4833439.00", app.Ui(Function() app.Form.Text))
         End Using
     End Sub
 
