@@ -156,4 +156,23 @@ Public Class MeasuringTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WithGpsDataLinesCarryTheFixOrStarsBetweenFixes()
+        Dim tower = "$GPGGA,120000.00,4338.55400,N,07923.22833,W,1,08,0.9,76.0,M,-35.0,M,,*69"
+        Using dev As New Devices({"57001.250"}, {tower}), app As New Handheld(Setup("GPS:", "True"))
+            app.Tab = 4
+            Handheld.Key(1002)
+            Handheld.WaitUntil(Function() app.Text("txtBoxLat") <> "", "no fix")
+            OpenDataFile(app, "/TempMag Data/gps.txt")
+            app.Tab = 2
+            Handheld.Key(1006)
+            Handheld.WaitUntil(Function() DataLines("/TempMag Data/gps.txt").Any(Function(l) l.StartsWith("43.")), "no fix logged")
+            Handheld.Key(1006)
+            Handheld.Eventually(False, Function() Measuring(app))
+            Dim lines = DataLines("/TempMag Data/gps.txt")
+            Assert.Contains("43.642567,-79.387139,76.0,0.9,57001.250,0.000,12:00:00.00", lines)
+            Assert.Contains(lines, Function(l) l.StartsWith("*,*,76.0,0.9,57001.250,0.000,12:00:00.00"))
+        End Using
+    End Sub
+
 End Class
