@@ -222,8 +222,11 @@ Public Class NavigationTests
             app.Tab = 2
             Dim map = app.Member(Of PictureBox)("PictureBoxMap")
             Dim onMouseMove = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            app.Ui(Sub() onMouseMove.Invoke(map, {New MouseEventArgs(MouseButtons.None, 0, 84, 61, 0)}))
-            Assert.Equal("Easting: 630084.00     Northing: 4833439.00", app.Ui(Function() app.Form.Text))
+            ' read in the same call, before a real pointer's move can change the title
+            Assert.Equal("Easting: 630084.00     Northing: 4833439.00", app.Ui(Function()
+                                                                                    onMouseMove.Invoke(map, {New MouseEventArgs(MouseButtons.None, 0, 84, 61, 0)})
+                                                                                    Return app.Form.Text
+                                                                                End Function))
         End Using
     End Sub
 
