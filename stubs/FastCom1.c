@@ -206,6 +206,16 @@ static int readFixes(int fd, GPSDATA *p, int ms, int stopAtFirst)
     }
 }
 
+/* Copies a fix's time, position and projection. */
+static void takeFix(GPSDATA *to, const GPSDATA *fix)
+{
+    to->UTC_Hour = fix->UTC_Hour; to->UTC_Min = fix->UTC_Min;
+    to->UTC_Sec = fix->UTC_Sec; to->UTC_Milsec = fix->UTC_Milsec;
+    to->Lat = fix->Lat; to->Lon = fix->Lon;
+    to->easting = fix->easting; to->northing = fix->northing;
+    to->utmXZone = fix->utmXZone; to->utmYZone = fix->utmYZone;
+}
+
 int SelreliaReadGPS(int h, GPSDATA *p)
 {
     GPSDATA fix;
@@ -214,11 +224,8 @@ int SelreliaReadGPS(int h, GPSDATA *p)
     pthread_mutex_unlock(&lock);
     if (!readFixes(h, &fix, 1500, 1)) return 0;
     pthread_mutex_lock(&lock);
-    g.UTC_Hour = p->UTC_Hour = fix.UTC_Hour; g.UTC_Min = p->UTC_Min = fix.UTC_Min;
-    g.UTC_Sec = p->UTC_Sec = fix.UTC_Sec; g.UTC_Milsec = p->UTC_Milsec = fix.UTC_Milsec;
-    g.Lat = p->Lat = fix.Lat; g.Lon = p->Lon = fix.Lon;
-    g.easting = p->easting = fix.easting; g.northing = p->northing = fix.northing;
-    g.utmXZone = p->utmXZone = fix.utmXZone; g.utmYZone = p->utmYZone = fix.utmYZone;
+    takeFix(&g, &fix);
+    takeFix(p, &fix);
     pthread_mutex_unlock(&lock);
     return 1;
 }
@@ -314,10 +321,7 @@ static void reading(int inThread)
         firstOfRun = 0;
     }
     if (newFix) {
-        g.UTC_Hour = fix.UTC_Hour; g.UTC_Min = fix.UTC_Min; g.UTC_Sec = fix.UTC_Sec;
-        g.UTC_Milsec = fix.UTC_Milsec; g.Lat = fix.Lat; g.Lon = fix.Lon;
-        g.easting = fix.easting; g.northing = fix.northing;
-        g.utmXZone = fix.utmXZone; g.utmYZone = fix.utmYZone;
+        takeFix(&g, &fix);
         steer(&g);
     }
     if (inThread && g.AutoSTinc == 1 && g.UsingGPS == 0) g.Station += g.Station_inc;

@@ -235,14 +235,12 @@ Public Class FilesKeysTests
                                                 CType(Handheld.Get(recall, "ComboBoxGraphData"), ComboBox).SelectedIndex = 0
                                                 CType(Handheld.Get(recall, "ComboBoxScaleGraphic"), ComboBox).SelectedIndex = 1
                                             End Sub))
-            Dim onDoubleClick = GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            Dim onMouseMove = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            recall.Invoke(New MethodInvoker(Sub() onDoubleClick.Invoke(graph, {EventArgs.Empty})))
+            Handheld.Raise(graph, "OnDoubleClick", EventArgs.Empty)
             Assert.Equal("MUST OPEN FILE", CStr(recall.Invoke(Function() status.Text)))
             Handheld.Click(CType(Handheld.Get(recall, "btnOpenFile"), Button))
             Handheld.ChooseFile("/DiskOnChip/recall.txt")
-            recall.Invoke(New MethodInvoker(Sub() onDoubleClick.Invoke(graph, {EventArgs.Empty})))
-            recall.Invoke(New MethodInvoker(Sub() onMouseMove.Invoke(graph, {New MouseEventArgs(MouseButtons.None, 0, 2, 5, 0)})))
+            Handheld.Raise(graph, "OnDoubleClick", EventArgs.Empty)
+            Handheld.Raise(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 5, 0))
             Assert.Equal("X:  10       Y:  21      Z:  55001.5", CStr(recall.Invoke(Function() status.Text)))
             recall.Invoke(New MethodInvoker(AddressOf recall.Close))
         End Using
@@ -272,13 +270,12 @@ Public Class FilesKeysTests
         Using app As New Handheld()
             app.Tab = 5
             ' the designer keeps this button hidden and disabled, so its Click is raised directly
-            Dim onClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            app.Ui(Sub() onClick.Invoke(app.Member(Of Button)("btnTimeDate"), {EventArgs.Empty}))
+            Handheld.Raise(app.Member(Of Button)("btnTimeDate"), "OnClick", EventArgs.Empty)
             Assert.False(File.Exists("/tmp/control-ran"))
             Directory.CreateDirectory("/Windows")
             File.WriteAllText("/Windows/Control.exe", "#!/bin/sh" & vbLf & "sleep 1; touch /tmp/control-ran" & vbLf)
             Process.Start("chmod", "+x /Windows/Control.exe").WaitForExit()
-            app.Ui(Sub() onClick.Invoke(app.Member(Of Button)("btnTimeDate"), {EventArgs.Empty}))
+            Handheld.Raise(app.Member(Of Button)("btnTimeDate"), "OnClick", EventArgs.Empty)
             Assert.True(File.Exists("/tmp/control-ran"))
             File.Delete("/tmp/control-ran")
         End Using

@@ -105,9 +105,25 @@ Public Class Handheld
 
     ''' <summary>A tap on a control: its MouseDown with the given button at x, y.</summary>
     Public Sub Tap(ByVal control As Control, ByVal button As MouseButtons, Optional ByVal x As Integer = 1, Optional ByVal y As Integer = 1)
-        Dim onMouseDown = GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance)
-        control.BeginInvoke(New MethodInvoker(Sub() onMouseDown.Invoke(control, {New MouseEventArgs(button, 1, x, y, 0)})))
+        control.BeginInvoke(New MethodInvoker(Sub() EventMethod("OnMouseDown").Invoke(control, {New MouseEventArgs(button, 1, x, y, 0)})))
     End Sub
+
+    ''' <summary>
+    ''' Raises a control's event through its protected On… method on the control's thread, for the
+    ''' events a test can't give through a public member (a hidden button's Click, a pointer move).
+    ''' </summary>
+    Public Shared Sub Raise(ByVal control As Control, ByVal onEvent As String, ByVal args As EventArgs)
+        control.Invoke(New MethodInvoker(Sub() EventMethod(onEvent).Invoke(control, {args})))
+    End Sub
+
+    Private Shared Function EventMethod(ByVal name As String) As MethodInfo
+        Return GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance)
+    End Function
+
+    ''' <summary>Whether the measure timer runs.</summary>
+    Public Function Measuring() As Boolean
+        Return Ui(Function() Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled)
+    End Function
 
     ''' <summary>Clicks a button of any open window without waiting for its handler.</summary>
     Public Shared Sub Click(ByVal b As Button)

@@ -19,10 +19,6 @@ Public Class MeasuringTests
         End Using
     End Function
 
-    Private Shared Function Measuring(ByVal app As Handheld) As Boolean
-        Return app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled)
-    End Function
-
     <Fact>
     Public Sub StopAndGoTakesOneReadingPerPress()
         Using dev As New Devices({"57001.250,57011.000", "57003.250,57012.000"}, Devices.Walk),
@@ -36,7 +32,7 @@ Public Class MeasuringTests
             Assert.Equal("9.75", app.Text("lblGrad12"))
             Handheld.Eventually(1, Function() DataLines("/TempMag Data/sg.txt").Length)
             Assert.StartsWith("0.000,10.000,57001.250,57011.000,0.000,", DataLines("/TempMag Data/sg.txt")(0))
-            Handheld.Eventually(False, Function() Measuring(app))
+            Handheld.Eventually(False, Function() app.Measuring())
             Handheld.Key(1006)
             Handheld.Eventually("57003.25", Function() app.Text("lblNumH1"))
             Assert.Equal("2.00", app.Text("lblNoise1"))
@@ -64,7 +60,7 @@ Public Class MeasuringTests
             Thread.Sleep(1000)
             Assert.Equal(2, app.Tab)
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() Measuring(app))
+            Handheld.Eventually(False, Function() app.Measuring())
             Handheld.Eventually(True, Function() File.Exists("/DiskOnChip/DataBackup/srch.txt"))
             Dim logged = DataLines("/TempMag Data/srch.txt").Length
             Thread.Sleep(1000)
@@ -87,7 +83,7 @@ Public Class MeasuringTests
             ' scale 10: 57004.75 plots at 0.475 of the height
             Assert.True(app.Ui(Function() Enumerable.Range(1, 8).Any(Function(x) graph.GetPixel(x, CInt(0.475 * 176 - 1)).ToArgb() = Color.Red.ToArgb())))
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() Measuring(app))
+            Handheld.Eventually(False, Function() app.Measuring())
             Dim values As Panel = app.Member(Of Panel)("PanelGrfSensor1And2")
             Dim shown = app.Ui(Function() values.Visible)
             app.Tap(app.Member(Of Panel)("PanelGraph"), MouseButtons.Left)
@@ -114,7 +110,7 @@ Public Class MeasuringTests
             app.Tap(panel, MouseButtons.Left)
             Handheld.Eventually("10", Function() app.Text("tboxStation"))
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() Measuring(app))
+            Handheld.Eventually(False, Function() app.Measuring())
         End Using
     End Sub
 
@@ -151,7 +147,7 @@ Public Class MeasuringTests
             Handheld.Key(1006)
             Assert.Equal("GPS not initialized !", Handheld.Answer("OK"))
             Thread.Sleep(500)
-            Assert.False(Measuring(app))
+            Assert.False(app.Measuring())
             Assert.Equal("", app.Text("lblNumH1"))
         End Using
     End Sub
@@ -168,7 +164,7 @@ Public Class MeasuringTests
             Handheld.Key(1006)
             Handheld.WaitUntil(Function() DataLines("/TempMag Data/gps.txt").Any(Function(l) l.StartsWith("43.")), "no fix logged")
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() Measuring(app))
+            Handheld.Eventually(False, Function() app.Measuring())
             Dim lines = DataLines("/TempMag Data/gps.txt")
             Assert.Contains("43.642567,-79.387139,76.0,0.9,57001.250,0.000,12:00:00.00", lines)
             Assert.Contains(lines, Function(l) l.StartsWith("*,*,76.0,0.9,57001.250,0.000,12:00:00.00"))

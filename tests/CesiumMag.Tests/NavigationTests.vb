@@ -140,7 +140,7 @@ Public Class NavigationTests
         Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of PictureBox)(arrow).Visible))
         Dim title = app.Ui(Function() app.Form.Text)
         Handheld.Key(1006)
-        Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+        Handheld.Eventually(False, Function() app.Measuring())
         Return title
     End Function
 
@@ -162,7 +162,7 @@ Public Class NavigationTests
             Handheld.Key(1006)
             Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of PictureBox)("pbTurnLeftg").Visible))
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+            Handheld.Eventually(False, Function() app.Measuring())
             dev.Dispose()
         End Using
     End Sub
@@ -189,7 +189,7 @@ Public Class NavigationTests
             Thread.Sleep(500)
             Assert.Equal("", app.Text("lblNumH1"))
             Handheld.Key(1006)
-            Handheld.Eventually(False, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerMeasur").Enabled))
+            Handheld.Eventually(False, Function() app.Measuring())
             dev.Dispose()
         End Using
     End Sub
@@ -221,10 +221,9 @@ Public Class NavigationTests
             LoadMap(app)
             app.Tab = 2
             Dim map = app.Member(Of PictureBox)("PictureBoxMap")
-            Dim onMouseMove = GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             ' read in the same call, before a real pointer's move can change the title
             Assert.Equal("Easting: 630084.00     Northing: 4833439.00", app.Ui(Function()
-                                                                                    onMouseMove.Invoke(map, {New MouseEventArgs(MouseButtons.None, 0, 84, 61, 0)})
+                                                                                    Handheld.Raise(map, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 84, 61, 0))
                                                                                     Return app.Form.Text
                                                                                 End Function))
         End Using

@@ -78,8 +78,7 @@ Public Class PortsTests
                 Assert.StartsWith("GPS Sync", app.Ui(Function() app.Form.Text))
                 Handheld.Eventually("12:00:00.00 GMT", Function() app.Text("txtBoxUTC"))
                 ' the designer keeps PPS check hidden, so its Click is raised directly
-                Dim onClick = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                app.Ui(Sub() onClick.Invoke(app.Member(Of Button)("btnPPSCheck"), {EventArgs.Empty}))
+                Handheld.Raise(app.Member(Of Button)("btnPPSCheck"), "OnClick", EventArgs.Empty)
                 Assert.False(app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerGPS").Enabled))
             End Using
         End Using
