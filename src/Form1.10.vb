@@ -175,6 +175,9 @@ Partial Public Class Form1
         If Me.TabControl1.SelectedIndex <> 4 Then Return
 
 
+        ' The timer stays off during the sync so a tick cannot read the port while it is closed
+        ' or while the time pulse is hooked.
+        TimerGPS.Enabled = False
         With GPSComm
             If .PortOpen Then .PortOpen = False
             Try
@@ -190,9 +193,6 @@ Partial Public Class Form1
         End With
         Cursor.Current = Cursors.WaitCursor
         btnPPS.Enabled = False
-        ' The timer stays off during the sync so a tick cannot read the port while the time pulse
-        ' is hooked.
-        TimerGPS.Enabled = False
         Application.DoEvents()
         Me.Text = "GPS Sync....     F1:TAB   F2:InitGPS   F3:SyncGPS   F4:BACKUP  F5:MarkGrid   F6:MEASURE(->ON)"
 
@@ -569,7 +569,7 @@ Done:
     End Sub
 
     Private Sub btnOpenMapFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenMapFile.Click
-        MapFile.Filter = "Image Files(*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF"
+        MapFile.Filter = "Image Files(*.BMP;*.JPG;*.GIF)|*.BMP;*.JPG;*.GIF;*.bmp;*.jpg;*.gif"
 
         If IO.Directory.Exists("\DiskOnChip\WP") = True Then
             MapFile.InitialDirectory = "\DiskOnChip\WP"
@@ -606,7 +606,8 @@ Done:
         Dim sbrush As New SolidBrush(Color.RoyalBlue)
 
         Dim myFont As New Font(FontFamily.GenericSerif, 8, FontStyle.Bold)
-        MAPORG = New Bitmap(MapFile.FileName)
+        ' Read through a stream, so a name with mixed separators opens as other file calls do.
+        MAPORG = New Bitmap(IO.File.OpenRead(MapFile.FileName))
         MAP = New Bitmap(PictureBoxMap.Size.Width, PictureBoxMap.Size.Height)
         Mapgrf = Graphics.FromImage(MAP)
         Dim rec3 As Drawing.Rectangle

@@ -765,7 +765,7 @@ Partial Public Class Form1
             ' SelectedIndex reports -1 when nothing is selected, and 716 stores that, so -1 is
             ' reset here. The stored index must also still fit the new list, because it is kept
             ' across mode changes.
-            If GraphDataIndex < 0 Then
+            If GraphDataIndex < 0 Or GraphDataIndex >= ComboBoxGraphData.Items.Count Then
                 GraphDataIndex = 0
             End If
             ComboBoxGraphData.SelectedIndex = GraphDataIndex

@@ -343,8 +343,8 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         ' The default name is "T", hour, minute, "D", year, month, day, all unpadded. For example,
         ' 9:05 gives "T95...".
         dlg.FileName = "T" + Convert.ToString(td.wHour) + Convert.ToString(td.wMinute) + "D" + Convert.ToString(td.wYear) + Convert.ToString(td.wMonth) + Convert.ToString(td.wDay)
-        dlg.ShowDialog()
-        ' An empty name is treated as cancel.
+        ' Cancel, or an empty name, opens nothing.
+        If dlg.ShowDialog() = DialogResult.Cancel Then Exit Sub
         If dlg.FileName = vbNullString Then Exit Sub
 
         Dim strarray() As String

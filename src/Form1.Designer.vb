@@ -320,7 +320,7 @@ Partial Class Form1
         '
         'ProgressBarContrast
         '
-        Me.ProgressBarContrast.Location = New System.Drawing.Point(328, 312)
+        Me.ProgressBarContrast.Location = New System.Drawing.Point(328, 187)
         Me.ProgressBarContrast.Maximum = 255
         Me.ProgressBarContrast.Name = "ProgressBarContrast"
         Me.ProgressBarContrast.Size = New System.Drawing.Size(112, 16)

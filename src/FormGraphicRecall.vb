@@ -213,6 +213,8 @@ aa:
 
     Private Sub PanelGraph_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PanelGraph.MouseMove
 
+        ' Until a file is open the status keeps its message.
+        If sr Is Nothing Then Exit Sub
         If e.X < 0 Or e.X > x.Length - 1 Then Exit Sub
         StatusBar1.Text = "X:  " + Convert.ToString(x(e.X)) + "       Y:  " + _
             Convert.ToString(y(e.X)) + "      Z:  " + Convert.ToString(z(e.X))

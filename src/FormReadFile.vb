@@ -40,6 +40,8 @@ Public Class FormReadFile
         btnOpenFile.Hide()
 
         numlines = 0
+        ' The first page replaces what the box shows.
+        txtboxReadFile.Text = Nothing
 
         ' sr stays open after the first page so Next Page continues from where this read stopped.
         sr = New StreamReader(ofd1.FileName, System.Text.Encoding.ASCII)

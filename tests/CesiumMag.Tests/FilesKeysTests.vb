@@ -77,10 +77,18 @@ Public Class FilesKeysTests
 
     <Fact>
     Public Sub OpenDataFileCreatesItWithItsHeaderOnce()
+        For Each preset In Directory.GetFiles(".", "T*D*.txt")
+            File.Delete(preset)
+        Next
         Using app As New Handheld(Handheld.IniWith("Survay name:", "Bog"))
             app.Tab = 1
             Handheld.Key(1003)
+            Handheld.ChooseFile(Nothing)
+            Handheld.Key(1003)
             Handheld.ChooseFile("/TempMag Data/line7")
+            Handheld.WaitUntil(Function() File.Exists("/TempMag Data/line7.txt") AndAlso File.ReadAllText("/TempMag Data/line7.txt").EndsWith(New String("="c, 76) & vbCrLf), "no header")
+            ' Cancel opened nothing, not even the preset name
+            Assert.Empty(Directory.GetFiles(".", "T*D*.txt"))
             Dim header As String = File.ReadAllText("/TempMag Data/line7.txt")
             Assert.StartsWith("//============================= FENTETIX SMART DEVICES", header)
             Assert.Contains("/!Survay----: Bog" & vbCrLf, header)
@@ -118,7 +126,7 @@ Public Class FilesKeysTests
             Dim bar As ProgressBar = app.Member(Of ProgressBar)("ProgressBarContrast")
             app.Tap(logo, MouseButtons.Right)
             Handheld.Eventually(190, Function() app.Ui(Function() bar.Value))
-            Assert.True(app.Ui(Function() bar.Visible))
+            Assert.True(app.Ui(Function() bar.Visible AndAlso bar.Parent.ClientRectangle.Contains(bar.Bounds)))
             For i As Integer = 1 To 15
                 app.Tap(logo, MouseButtons.Right)
             Next
@@ -143,6 +151,7 @@ Public Class FilesKeysTests
             Handheld.Key(1003)
             Handheld.ChooseFile("/TempMag Data/notes.txt")
             Handheld.Answer("OK")
+            Handheld.Eventually("/TempMag Data/notes.txt", Function() app.Member(Of String)("DataStoragePath"))
             app.Tab = 2
             Handheld.Key(1002)
             Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of Panel)("PanelNoteEntry").Visible))
@@ -166,6 +175,7 @@ Public Class FilesKeysTests
             Handheld.Key(1003)
             Handheld.ChooseFile("/TempMag Data/b1.txt")
             Handheld.Answer("OK")
+            Handheld.Eventually("/TempMag Data/b1.txt", Function() app.Member(Of String)("DataStoragePath"))
             Handheld.Key(1004)
             Handheld.Eventually(True, Function() File.Exists("/DiskOnChip/DataBackup/b1.txt"))
             Assert.Equal("data" & vbCrLf, File.ReadAllText("/DiskOnChip/DataBackup/b1.txt"))
@@ -213,7 +223,7 @@ Public Class FilesKeysTests
             Handheld.Click(CType(Handheld.Get(reader, "btnOpenFile"), Button))
             Handheld.ChooseFile("/tmp/reader.txt")
             Handheld.Eventually(True, Function() CStr(reader.Invoke(Function() box.Text)).EndsWith("line 50" & vbCrLf))
-            Assert.Contains("FROMline 1" & vbCrLf, CStr(reader.Invoke(Function() box.Text)))
+            Assert.StartsWith("line 1" & vbCrLf, CStr(reader.Invoke(Function() box.Text)))
             Handheld.Click(CType(Handheld.Get(reader, "btnNextBlockRead"), Button))
             Handheld.Eventually(True, Function() CStr(reader.Invoke(Function() box.Text)).StartsWith("line 51" & vbCrLf))
             Handheld.Click(CType(Handheld.Get(reader, "btnNextBlockRead"), Button))
@@ -235,10 +245,13 @@ Public Class FilesKeysTests
                                                 CType(Handheld.Get(recall, "ComboBoxGraphData"), ComboBox).SelectedIndex = 0
                                                 CType(Handheld.Get(recall, "ComboBoxScaleGraphic"), ComboBox).SelectedIndex = 1
                                             End Sub))
+            ' Mono follows each click with a pointer move
             Handheld.Raise(graph, "OnDoubleClick", EventArgs.Empty)
+            Handheld.Raise(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 5, 0))
             Assert.Equal("MUST OPEN FILE", CStr(recall.Invoke(Function() status.Text)))
             Handheld.Click(CType(Handheld.Get(recall, "btnOpenFile"), Button))
             Handheld.ChooseFile("/DiskOnChip/recall.txt")
+            Handheld.WaitUntil(Function() Handheld.Get(recall, "sr") IsNot Nothing, "the file was not opened")
             Handheld.Raise(graph, "OnDoubleClick", EventArgs.Empty)
             Handheld.Raise(graph, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 2, 5, 0))
             Assert.Equal("X:  10       Y:  21      Z:  55001.5", CStr(recall.Invoke(Function() status.Text)))

@@ -195,21 +195,25 @@ Public Class Handheld
         Return message
     End Function
 
-    ''' <summary>Waits for a file dialog, types the file name into it and confirms.</summary>
-    Public Shared Sub ChooseFile(ByVal fileName As String)
+    ''' <summary>
+    ''' Waits for a file dialog and confirms a file: its name typed in or, fromList, its item picked
+    ''' from the dialog's list. Nothing cancels the dialog.
+    ''' </summary>
+    Public Shared Sub ChooseFile(ByVal fileName As String, Optional ByVal fromList As Boolean = False)
         Dim dialogForm As Form = Nothing
         WaitUntil(Function()
                       dialogForm = Dialog()
                       Return dialogForm IsNot Nothing AndAlso dialogForm.GetType().Name <> "MessageBoxForm"
                   End Function, "no file dialog: " & String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & "/" & f.Visible & "/" & f.Text)))
-        Dim confirm As Button = Nothing
-        dialogForm.Invoke(New MethodInvoker(
-            Sub()
-                Dim all = Descendants(dialogForm)
-                all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = fileName
-                confirm = all.OfType(Of Button)().First(Function(b) {"Open", "Save"}.Contains(b.Text.Replace("&", "")))
-            End Sub))
-        Click(confirm)
+        Dim all = CType(dialogForm.Invoke(Function() Descendants(dialogForm)), List(Of Control))
+        Dim listed = Function() CType(dialogForm.Invoke(Function() all.OfType(Of ListView)().First().Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = fileName)), ListViewItem)
+        If fromList Then
+            WaitUntil(Function() listed() IsNot Nothing, fileName & " is not listed")
+            dialogForm.Invoke(New MethodInvoker(Sub() listed().Selected = True))
+        ElseIf fileName IsNot Nothing Then
+            dialogForm.Invoke(New MethodInvoker(Sub() all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown AndAlso c.GetType() Is GetType(ComboBox)).Text = fileName))
+        End If
+        Click(all.OfType(Of Button)().First(Function(b) If(fileName Is Nothing, {"Cancel"}, {"Open", "Save"}).Contains(b.Text.Replace("&", ""))))
         ' an existing file is confirmed in a box of its own, which the test answers
         WaitUntil(Function() Not dialogForm.Visible OrElse Dialog() IsNot dialogForm, "the file dialog stayed open")
     End Sub

@@ -72,8 +72,10 @@ Public Class MeasuringTests
     <Fact>
     Public Sub GraphicTabPlotsTheChosenChannelAndClears()
         Using dev As New Devices({"57001.250", "57004.750"}, Devices.Walk),
-              app As New Handheld(Setup("Graph Scl:", "2"))
+              app As New Handheld(Setup("Graph Scl:", "2", "Graph Data:", "2"))
+            ' a stored channel past the one sensor's list falls back to H1
             app.Tab = 3
+            Assert.Equal("H1", app.Text("ComboBoxGraphData"))
             Dim graph As Bitmap = app.Member(Of Bitmap)("bitmap")
             Dim redPixels = Function() app.Ui(Function() Enumerable.Range(0, graph.Width).Count(Function(x) Enumerable.Range(0, graph.Height).Any(Function(y) graph.GetPixel(x, y).ToArgb() = Color.Red.ToArgb())))
             Assert.Equal(0, redPixels())
@@ -162,12 +164,13 @@ Public Class MeasuringTests
             OpenDataFile(app, "/TempMag Data/gps.txt")
             app.Tab = 2
             Handheld.Key(1006)
-            Handheld.WaitUntil(Function() DataLines("/TempMag Data/gps.txt").Any(Function(l) l.StartsWith("43.")), "no fix logged")
+            ' the lines from the first fix on: a star line before it carries what the GPS tab left
+            Dim fromFix = Function() DataLines("/TempMag Data/gps.txt").SkipWhile(Function(l) Not l.StartsWith("43.")).ToArray()
+            Handheld.WaitUntil(Function() fromFix().Any(Function(l) l.StartsWith("*,*")), "no star line after the fix")
             Handheld.Key(1006)
             Handheld.Eventually(False, Function() app.Measuring())
-            Dim lines = DataLines("/TempMag Data/gps.txt")
-            Assert.Contains("43.642567,-79.387139,76.0,0.9,57001.250,0.000,12:00:00.00", lines)
-            Assert.Contains(lines, Function(l) l.StartsWith("*,*,76.0,0.9,57001.250,0.000,12:00:00.00"))
+            Assert.Equal("43.642567,-79.387139,76.0,0.9,57001.250,0.000,12:00:00.00", fromFix()(0))
+            Assert.StartsWith("*,*,76.0,0.9,57001.250,0.000,12:00:00.00", fromFix().First(Function(l) l.StartsWith("*,*")))
         End Using
     End Sub
 

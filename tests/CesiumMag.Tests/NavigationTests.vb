@@ -38,10 +38,11 @@ Public Class NavigationTests
 
     Private Shared Sub LoadMap(ByVal app As Handheld)
         app.Tab = 1
-        For Each pick In {"btnOpenWpFile:/DiskOnChip/WP/tower.wpt", "btnOpenMapInfo:/DiskOnChip/WP/tower.txt", "btnOpenMapFile:/DiskOnChip/WP/tower.bmp"}
+        For Each pick In {"btnOpenWpFile:/DiskOnChip/WP/tower.wpt", "btnOpenMapInfo:/DiskOnChip/WP/tower.txt", "btnOpenMapFile:tower.bmp"}
             Dim parts = pick.Split(":"c)
             Handheld.Click(app.Member(Of Button)(parts(0)))
-            Handheld.ChooseFile(parts(1))
+            ' the map image is picked from the dialog's list, as a tap picks it
+            Handheld.ChooseFile(parts(1), fromList:=parts(1) = "tower.bmp")
         Next
         Handheld.WaitUntil(Function() app.Member(Of Bitmap)("MAP") IsNot Nothing, "no map")
     End Sub
@@ -82,6 +83,13 @@ Public Class NavigationTests
             Assert.Equal(Color.Cyan.ToArgb(), Pixel(app, 84, 62))
             Assert.Equal(Color.White.ToArgb(), Pixel(app, 84, 75))
             Assert.Equal(Color.White.ToArgb(), Pixel(app, 100, 62))
+            Handheld.Key(1005)
+            Handheld.Eventually(True, Function() File.ReadAllText(Handheld.IniPath).Contains("tower.bmp"))
+        End Using
+        ' the next start draws the saved map again
+        Using app As New Handheld(prepareFolders:=False)
+            Handheld.WaitUntil(Function() app.Member(Of Bitmap)("MAP") IsNot Nothing, "no map")
+            Assert.Equal(Color.Cyan.ToArgb(), Pixel(app, 84, 62))
         End Using
     End Sub
 

@@ -69,8 +69,15 @@ Public Class PortsTests
     Public Sub SyncGpsHooksThePulseAndRestartsTheTimerAndPpsCheckStopsIt()
         Using app As New Handheld()
             app.Tab = 4
+            Dim receiver As New Devices(Readings, Devices.Walk)
+            Handheld.Key(1002)
+            Handheld.Eventually("12:00:00.00 GMT", Function() app.Text("txtBoxUTC"))
+            receiver.Dispose()
             Handheld.Key(1003)
             Assert.Equal(" GPS Syncronization error", Handheld.Answer("OK"))
+            ' no tick reads the closed port
+            Assert.False(app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerGPS").Enabled))
+            app.SetText("txtBoxUTC", "")
             Using dev As New Devices(Readings, Devices.Walk)
                 Handheld.Key(1003)
                 Handheld.Eventually(True, Function() app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerGPS").Enabled))
