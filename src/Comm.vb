@@ -37,20 +37,11 @@ Partial Module Module2
         Private Structure DCB
             Public DCBlength As Integer
             Public BaudRate As Integer
-            Public fBinary As Integer
-            Public fParity As Integer
-            Public fOutxCtsFlow As Integer
-            Public fOutxDsrFlow As Integer
-            Public fDtrControl As Integer
-            Public fDsrSensitivity As Integer
-            Public fTXContinueOnXoff As Integer
-            Public fOutX As Integer
-            Public fInX As Integer
-            Public fErrorChar As Integer
-            Public fNull As Integer
-            Public fRtsControl As Integer
-            Public fAbortOnError As Integer
-            Public fDummy2 As Integer
+            ' The native DCB packs its flags into one DWORD of bit fields: fBinary is bit 0,
+            ' fParity 1, fOutxCtsFlow 2, fOutxDsrFlow 3, fDtrControl 4-5, fDsrSensitivity 6,
+            ' fTXContinueOnXoff 7, fOutX 8, fInX 9, fErrorChar 10, fNull 11, fRtsControl 12-13,
+            ' fAbortOnError 14 and fDummy2 the rest.
+            Public fBitFields As Integer
             Public wReserved As Short
             Public XonLim As Short
             Public XoffLim As Short
@@ -127,15 +118,14 @@ Partial Module Module2
         End Function
 
         ''' <summary>
-        ''' lpNumberOfBytesWritten is ByVal here, so a caller's byte-count variable is never updated
-        ''' by this call.
+        ''' lpNumberOfBytesWritten is ByRef, so the call sets the caller's byte-count variable.
         ''' </summary>
         <DllImport("Coredll", EntryPoint:="WriteFile")> _
         Private Shared Function WriteFile _
           (ByVal hFile As Integer, _
            ByVal lpBuffer() As Byte, _
            ByVal nNumberOfBytesToWrite As Integer, _
-           ByVal lpNumberOfBytesWritten As Integer, _
+           ByRef lpNumberOfBytesWritten As Integer, _
            ByVal lpOverlapped As OVERLAPPED) _
            As Integer
         End Function
@@ -160,13 +150,13 @@ Partial Module Module2
         Public Const PURGE_RXCLEAR As Integer = &H8
 
         'DCB Definitions
-        Private Const STOPBITS_10 As Byte = &H1
-        Private Const STOPBITS_15 As Byte = &H2
-        Private Const STOPBITS_20 As Byte = &H4
-        Private Const DATABITS_5 As Byte = &H1
-        Private Const DATABITS_6 As Byte = &H2
-        Private Const DATABITS_7 As Byte = &H4
-        Private Const DATABITS_8 As Byte = &H8
+        Private Const STOPBITS_10 As Byte = &H0
+        Private Const STOPBITS_15 As Byte = &H1
+        Private Const STOPBITS_20 As Byte = &H2
+        Private Const DATABITS_5 As Byte = 5
+        Private Const DATABITS_6 As Byte = 6
+        Private Const DATABITS_7 As Byte = 7
+        Private Const DATABITS_8 As Byte = 8
         Private Const EVENPARITY As Byte = &H2
         Private Const MARKPARITY As Byte = &H3
         Private Const NOPARITY As Byte = &H0
@@ -226,10 +216,12 @@ Partial Module Module2
                 Return mintPort
             End Get
             Set(ByVal Value As Integer)
-                mintPort = Value
-                If mintPort < 1 Or mintPort > 16 Then
+                If Value < 1 Or Value > 16 Then
                     Throw New Exception("Invalid port number")
                 End If
+                mintPort = Value
+                ' An open port is closed first, so the probe below never takes its handle's place.
+                mintHandle = Close(mintHandle)
                 ' Port 11 is opened by a different device path than the other ports. Open uses the
                 ' same two paths, so keep the two places in step.
                 If Me.mintPort = 11 Then
@@ -394,8 +386,8 @@ Partial Module Module2
             End Set
         End Property
         ''' <summary>
-        ''' A number of 0 reads InputLen bytes. When the port is closed nothing is read and the
-        ''' function returns Nothing. Bytes above &amp;H7F decode as "?".
+        ''' A number of 0 reads up to InputLen bytes, and the string holds the bytes that came. When
+        ''' the port is closed nothing is read and the function returns Nothing. Bytes above &amp;H7F decode as "?".
         ''' </summary>
         Public Function Input(Optional ByVal number As Integer = 0) _
            As String
@@ -416,12 +408,12 @@ Partial Module Module2
                                 CInt(number), _
                                 intBytesRead, _
                                 udtOverlap)
-                ' A failed read marks the port closed and then throws.
+                ' A failed read closes the port and then throws.
                 If intRetVal = 0 Then
-                    mintHandle = INVALID_HANDLE_VALUE
+                    mintHandle = Close(mintHandle)
                     Throw New Exception("Error reading COM:" & mintPort)
                 Else
-                    Return asc.GetString(mbytRxBuffer, 0, UBound(mbytRxBuffer))
+                    Return asc.GetString(mbytRxBuffer, 0, intBytesRead)
                 End If
             End If
         End Function
@@ -567,7 +559,7 @@ Partial Module Module2
             ' A port number of 0 or below returns -1 without touching any device.
             If port > 0 Then
                 If handle = INVALID_HANDLE_VALUE Then
-                    Me.Close(handle)
+                    mintHandle = Me.Close(mintHandle)
                 Else
                     Return (INVALID_HANDLE_VALUE)
                 End If
@@ -587,19 +579,8 @@ Partial Module Module2
                     intRetVal = GetCommState(handle, udtDCB)
                     ' Binary mode, with no parity checking and no hardware or XON/XOFF flow
                     ' control. DTR and RTS control are both 0.
-                    udtDCB.fBinary = 1
-                    udtDCB.fParity = 0
-                    udtDCB.fOutxCtsFlow = 0
-                    udtDCB.fOutxDsrFlow = 0
-                    udtDCB.fDtrControl = 0
-                    udtDCB.fDsrSensitivity = 0
-                    udtDCB.fTXContinueOnXoff = 1
-                    udtDCB.fOutX = 0
-                    udtDCB.fInX = 0
-                    udtDCB.fErrorChar = 0
-                    udtDCB.fNull = 0
-                    udtDCB.fRtsControl = 0
-                    udtDCB.fAbortOnError = 0
+                    ' fBinary and fTXContinueOnXoff are 1; bits 1 to 14 otherwise are 0.
+                    udtDCB.fBitFields = (udtDCB.fBitFields And Not &H7FFF) Or &H1 Or &H80
                     udtDCB.StopBits = stopbits
                     udtDCB.ByteSize = databits
                     udtDCB.Parity = parity

@@ -290,7 +290,8 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, 8)
         '- get a sentence
         Dim gpsData As String = GPSComm.Input(146)
 
-        ' - is it an NMEA sentence (if not get the next one)
+        ' - is it an NMEA sentence (if not get the next one); fewer than eight characters are not
+        If Len(gpsData) < 8 Then GoTo Start
         If gpsData(0) <> "$" Then GoTo Start
         If gpsData(1) <> "G" Then GoTo Start
         If gpsData(2) <> "P" Then GoTo Start

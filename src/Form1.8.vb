@@ -257,10 +257,9 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
             While i < 1000
                 i = GetTickCount() - et : Application.DoEvents()
             End While
-            ' The sensor's answer plus CR must equal the command sent. Any change to the command
-            ' format also changes the expected echo.
+            ' The sensor's answer, with its CR, must equal the command sent. Any change to the
+            ' command format also changes the expected echo.
             ReturnString = .Input(17)
-            ReturnString = ReturnString + Chr(13)
             If strOutPut <> ReturnString Then
                 Dim response As DialogResult
                 response = MessageBox.Show("MAG (1,2) H/W Error", "ERROR", MessageBoxButtons.RetryCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

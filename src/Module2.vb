@@ -144,7 +144,7 @@ Partial Module Module2
     ''' </summary>
     Declare Function WaitForMultipleObjects Lib "coredll.dll" Alias "WaitForMultipleObjects" (ByVal nCount As UInteger, ByVal [handles] As IntPtr(), ByVal bWaitAll As Boolean, ByVal dwMilliseconds As Int32) As Int32
 
-    Declare Function GetAsyncKeyState Lib "coredll.dll" (ByVal vkey As Int32) As SByte
+    Declare Function GetAsyncKeyState Lib "coredll.dll" (ByVal vkey As Int32) As Short
     Declare Function RegisterHotKey Lib "coredll.dll" Alias "RegisterHotKey" (ByVal hWnd As IntPtr, ByVal id As Int32, ByVal fsModifiers As Int32, ByVal vk As Int32) As Boolean
     Declare Function UnregisterHotKey Lib "coredll.dll" Alias "UnregisterHotKey" (ByVal hWnd As IntPtr, ByVal id As Int32) As Int32
     Declare Function GetCapture Lib "coredll.dll" () As IntPtr

@@ -254,21 +254,44 @@ static int baudOf(speed_t s)
     }
 }
 
-/* The DCB's BaudRate is its second Int32. */
-int SetCommState(int h, int *dcb)
+/* The DCB as Comm.vb hands it: its flags are bit fields of one DWORD. */
+typedef struct {
+    int DCBlength, BaudRate, flags;
+    short wReserved, XonLim, XoffLim;
+    unsigned char ByteSize, Parity, StopBits;
+    char XonChar, XoffChar, ErrorChar, EofChar, EvtChar;
+    short wReserved1;
+} DCB;
+
+/* Takes the rate, 5 to 8 data bits, parity 0-4 (none, odd, even, mark, space) and stop bits 0-2
+   (1, 1.5, 2); as the driver does, it refuses other values, 1.5 stop bits with 6 to 8 data bits
+   and 2 stop bits with 5, and then leaves the port as it was. */
+int SetCommState(int h, DCB *dcb)
 {
+    static const tcflag_t sizes[] = { CS5, CS6, CS7, CS8 };
+    static const tcflag_t parities[] = { 0, PARENB | PARODD, PARENB, PARENB | CMSPAR | PARODD, PARENB | CMSPAR };
     struct termios t;
+    if (dcb->ByteSize < 5 || dcb->ByteSize > 8 || dcb->Parity > 4 || dcb->StopBits > 2 ||
+        (dcb->StopBits == 1 && dcb->ByteSize != 5) || (dcb->StopBits == 2 && dcb->ByteSize == 5)) {
+        errno = EINVAL;
+        return 0;
+    }
     if (tcgetattr(h, &t) != 0) return 0;
-    cfsetispeed(&t, speedOf(dcb[1]));
-    cfsetospeed(&t, speedOf(dcb[1]));
+    cfsetispeed(&t, speedOf(dcb->BaudRate));
+    cfsetospeed(&t, speedOf(dcb->BaudRate));
+    t.c_cflag &= ~(CSIZE | CSTOPB | PARENB | PARODD | CMSPAR);
+    t.c_cflag |= sizes[dcb->ByteSize - 5] | parities[dcb->Parity] | (dcb->StopBits ? CSTOPB : 0);
     return tcsetattr(h, TCSANOW, &t) == 0;
 }
 
-int GetCommState(int h, int *dcb)
+int GetCommState(int h, DCB *dcb)
 {
     struct termios t;
     if (tcgetattr(h, &t) != 0) return 0;
-    dcb[1] = baudOf(cfgetospeed(&t));
+    dcb->BaudRate = baudOf(cfgetospeed(&t));
+    dcb->ByteSize = (t.c_cflag & CSIZE) == CS5 ? 5 : (t.c_cflag & CSIZE) == CS6 ? 6 : (t.c_cflag & CSIZE) == CS7 ? 7 : 8;
+    dcb->StopBits = !(t.c_cflag & CSTOPB) ? 0 : dcb->ByteSize == 5 ? 1 : 2;
+    dcb->Parity = !(t.c_cflag & PARENB) ? 0 : (t.c_cflag & CMSPAR) ? ((t.c_cflag & PARODD) ? 3 : 4) : ((t.c_cflag & PARODD) ? 1 : 2);
     return 1;
 }
 
@@ -310,13 +333,16 @@ int ReadFile(int h, unsigned char *buf, int count, int *read_, void *overlapped)
     return 1;
 }
 
-int WriteFile(int h, const unsigned char *buf, int count, int written, void *overlapped)
+/* Without an OVERLAPPED the caller must give the place for the count written, or nothing is sent. */
+int WriteFile(int h, const unsigned char *buf, int count, int *written, void *overlapped)
 {
     int done = 0;
+    if (!written && !overlapped) { errno = EINVAL; return 0; }
     while (done < count) {
         int n = write(h, buf + done, count - done);
-        if (n < 0) { if (errno == EINTR || errno == EAGAIN) continue; return 0; }
+        if (n < 0) { if (errno == EINTR || errno == EAGAIN) continue; if (written) *written = done; return 0; }
         done += n;
     }
+    if (written) *written = done;
     return 1;
 }

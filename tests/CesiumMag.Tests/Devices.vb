@@ -28,13 +28,27 @@ Public Class Devices
         Return answer
     End Function
 
-    ''' <summary>The speed the magnetometer's line is set to.</summary>
-    Public Shared Function Speed() As String
-        Dim stty = Process.Start(New ProcessStartInfo("stty", "-F COM2 speed") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim answer = stty.StandardOutput.ReadToEnd().Trim()
-        stty.WaitForExit()
+    ''' <summary>What stty tells of the magnetometer's line: "speed" its speed, "-a" all its settings.</summary>
+    Public Shared Function Stty(ByVal query As String) As String
+        Return Shell("stty -F COM2 " & query)
+    End Function
+
+    ''' <summary>How many descriptors of this process are open on the magnetometer's line.</summary>
+    Public Shared Function OpenHere() As Integer
+        Return CInt(Shell("ls -l /proc/" & Process.GetCurrentProcess().Id & "/fd | grep -c -- '-> '$(readlink -f COM2)'$'"))
+    End Function
+
+    Private Shared Function Shell(ByVal command As String) As String
+        Dim sh = Process.Start(New ProcessStartInfo("/bin/sh", "-c """ & command & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim answer = sh.StandardOutput.ReadToEnd().Trim()
+        sh.WaitForExit()
         Return answer
     End Function
+
+    ''' <summary>Stops the devices where they are, or lets them go on.</summary>
+    Public Sub Pause(ByVal paused As Boolean)
+        Process.Start("kill", If(paused, "-STOP ", "-CONT ") & program.Id).WaitForExit()
+    End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Not program.HasExited Then program.Kill()

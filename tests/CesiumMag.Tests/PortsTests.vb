@@ -40,7 +40,7 @@ Public Class PortsTests
             Handheld.Key(1002)
             Handheld.Answer("Yes")
             Handheld.Eventually(vbCr, Function() Devices.AskMagnetometer("?"))
-            Assert.Equal("300", Devices.Speed())
+            Assert.Equal("300", Devices.Stty("speed"))
         End Using
     End Sub
 
@@ -62,6 +62,14 @@ Public Class PortsTests
             ' lat 45.5, lon -73.6 at 1.063 px per degree: row 47, column 113
             Dim map As Bitmap = app.Member(Of Bitmap)("GPSVIEWMAP")
             Assert.Equal(Color.DarkRed.ToArgb(), app.Ui(Function() map.GetPixel(113 + 5, 47).ToArgb()))
+            ' ticks that find the receiver silent (the first may still find a fix) wait for the next
+            dev.Pause(True)
+            Dim tick = GetType(CesiumMag.Form1).GetMethod("TimerGPS_Tick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            app.Ui(Sub() tick.Invoke(app.Form, {Nothing, EventArgs.Empty}))
+            app.Ui(Sub() tick.Invoke(app.Form, {Nothing, EventArgs.Empty}))
+            dev.Pause(False)
+            app.SetText("txtBoxUTC", "")
+            Handheld.Eventually(True, Function() app.Text("txtBoxUTC").EndsWith(" GMT"))
         End Using
     End Sub
 
@@ -114,6 +122,26 @@ Public Class PortsTests
         Assert.Equal("Invalid port number", Assert.ThrowsAny(Of Exception)(Sub() comm.CommPort = 17).Message)
         Assert.Equal(19200, comm.BaudRate)
         Assert.Null(comm.Input(10))
+    End Sub
+
+    <Fact>
+    Public Sub CommSetsTheLineAsAskedReadsWhatCameAndLeavesNoHandleBehind()
+        Using dev As New Devices(Readings, Devices.Walk)
+            Dim comm As Object = Activator.CreateInstance(GetType(CesiumMag.Form1).Assembly.GetType("CesiumMag.Module2+Comm"))
+            comm.CommPort = 2 : comm.BaudRate = 4800 : comm.DataBits = 7 : comm.StopBits = 3 : comm.Parity = "E" : comm.Timeout = 500
+            comm.PortOpen = True
+            ' a pseudo-terminal keeps 8 data bits and no parity, but takes the speed and stop bits
+            ' only from a line setting the driver accepts
+            Assert.Matches("^speed 4800 baud;.* cstopb ", Devices.Stty("-a").Replace(vbLf, " "))
+            comm.Output("R")
+            Assert.Equal("57001.250" & vbCr, comm.Input(20))
+            ' opening again, or choosing the port, while it is open closes the old handle first
+            comm.PortOpen = True
+            Assert.Equal(1, Devices.OpenHere())
+            comm.CommPort = 2
+            Assert.False(comm.PortOpen)
+            Assert.Equal(0, Devices.OpenHere())
+        End Using
     End Sub
 
 End Class
