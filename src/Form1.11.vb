@@ -215,7 +215,7 @@ Partial Public Class Form1
         ' F1ystart keeps the last height, so the first segment of the new sweep starts from the
         ' previous reading.
         If F1xend > PanelTrace.Size.Width Then
-            grfTrace.FillRectangle(New SolidBrush(Color.Cyan), 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
+            grfTrace.FillRectangle(Brushes.Cyan, 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
             F1xstart = 0
             PanelTrace.Invalidate()
         End If
@@ -416,54 +416,58 @@ Partial Public Class Form1
         ComboBoxMode.Focus()
     End Sub
 
+    ' The two fonts the buttons below swap on focus, made once rather than at every change.
+    Dim FocusedButtonFont As New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+    Dim ButtonFont As New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+
     Private Sub btnInitMag_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInitMag.GotFocus
         ' Underline marks the focused button for key navigation. Bold is restored on leave, and
         ' each button repeats this pair.
-        btnInitMag.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnInitMag.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnInitMag_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnInitMag.LostFocus
-        btnInitMag.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnInitMag.Font = ButtonFont
     End Sub
 
     Private Sub btnOpenDataFile_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenDataFile.GotFocus
-        btnOpenDataFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnOpenDataFile.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnOpenDataFile_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenDataFile.LostFocus
-        btnOpenDataFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnOpenDataFile.Font = ButtonFont
     End Sub
 
     Private Sub btnSaveNewSetup_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNewSetup.GotFocus
-        btnSaveNewSetup.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnSaveNewSetup.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnSaveNewSetup_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveNewSetup.LostFocus
-        btnSaveNewSetup.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnSaveNewSetup.Font = ButtonFont
     End Sub
 
     Private Sub btnOpenMapFile_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMapFile.GotFocus
-        btnOpenMapFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnOpenMapFile.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnOpenMapFile_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMapFile.LostFocus
-        btnOpenMapFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnOpenMapFile.Font = ButtonFont
     End Sub
 
     Private Sub btnOpenMapInfo_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMapInfo.GotFocus
-        btnOpenMapInfo.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnOpenMapInfo.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnOpenMapInfo_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenMapInfo.LostFocus
-        btnOpenMapInfo.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnOpenMapInfo.Font = ButtonFont
     End Sub
 
     Private Sub btnOpenWpFile_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenWpFile.GotFocus
-        btnOpenWpFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Underline)
+        btnOpenWpFile.Font = FocusedButtonFont
     End Sub
 
     Private Sub btnOpenWpFile_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOpenWpFile.LostFocus
-        btnOpenWpFile.Font = New Font("Tahoma", 9, System.Drawing.FontStyle.Bold)
+        btnOpenWpFile.Font = ButtonFont
     End Sub
 
     Public Sub Move_Numeric_Bar(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -169,7 +169,7 @@ Partial Public Class Form1
                     ButLineMinus.Visible = True
                     ButLinePlus.Visible = True
                     Dim scalstat As Decimal
-                    scalstat = Convert.ToDecimal(tboxStationInc.Text)
+                    If tboxStationInc.Text <> Nothing Then scalstat = Convert.ToDecimal(tboxStationInc.Text)
                     If scalstat < 0 Then
                         PictureSTDWN.Visible = True
                         PictureSTUP.Visible = False
@@ -217,6 +217,7 @@ Partial Public Class Form1
             ButLineMinus.Visible = True
             ButLinePlus.Visible = True
             Dim scalstat As Decimal
+            If tboxStationInc.Text <> Nothing Then scalstat = Convert.ToDecimal(tboxStationInc.Text)
             If scalstat < 0 Then
                 PictureSTDWN.Visible = True
                 PictureSTUP.Visible = False
@@ -644,7 +645,7 @@ Partial Public Class Form1
             TabPage6.Enabled = False
             ' While measuring, the trace is cleared to cyan and F1xstart is reset, so the trace
             ' restarts at the left edge.
-            grfTrace.FillRectangle(New SolidBrush(Color.Cyan), 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
+            grfTrace.FillRectangle(Brushes.Cyan, 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
             F1xstart = 0
             PanelTrace.Invalidate()
         Else

@@ -58,7 +58,7 @@ Partial Public Class Form1
 
             TabControl1.Update()
             TabPage6.Enabled = False
-            grfTrace.FillRectangle(New SolidBrush(Color.Cyan), 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
+            grfTrace.FillRectangle(Brushes.Cyan, 0, 0, PanelTrace.Size.Width, PanelTrace.Size.Height)
             F1xstart = 0
             PanelTrace.Invalidate()
 
@@ -741,7 +741,7 @@ MeasurDone:
     End Sub
 
     Public Function ClearGraph()
-        grf.FillRectangle(New SolidBrush(Color.White), 0, 0, PanelGraph.Size.Width, PanelGraph.Size.Height)
+        grf.FillRectangle(Brushes.White, 0, 0, PanelGraph.Size.Width, PanelGraph.Size.Height)
 
         If RadioButton1.Checked Then
             HInit()

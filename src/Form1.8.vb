@@ -33,7 +33,7 @@ Partial Public Class Form1
     Function ReadAllSensors() As Boolean
 
         SelreliaGetDataInfo(GpsDataReceived)
-        If hFileOpen Then
+        If hFileOpen <> 0 And hFileOpen <> -1 Then
             Dim ffMem As Integer
             ffMem = GpsDataReceived.FreeMemory
             ' With a data file open, the measurement is refused below 30000 free memory units, the
@@ -163,9 +163,10 @@ RR:
                 .Parity = "N"
                 .StopBits = 1
                 If .PortOpen = False Then .PortOpen = True
-                ' A handle of -1 is reported and not handed to GpsDataReceived.
+                ' A handle of -1 is reported, and measuring does not start.
                 If .mintHandle = -1 Then
                     MessageBox.Show("GPS Comm Error:")
+                    OpenPortsToMeasure = False : Exit Function
                 Else
                     GpsDataReceived.hGPSComm = .mintHandle
                 End If
@@ -303,7 +304,7 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         p1 = Format(y, "###0.000")
         data = data + p1.PadLeft(11, " "c)
         data = data + " "
-        p1 = Convert.ToString((i / 100))
+        p1 = Convert.ToString((i \ 100))
         ' Noise uses 2 decimals, padded to 7 characters.
         Dim p5 As String = Format(Noise, "###0.00") : p5 = p5.PadLeft(7, " "c)
         '''''''''''''''' H1 '''''''''''''''''''''''''
@@ -316,7 +317,7 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         ElseIf RadioButton3.Checked Then
             data = data + h1.PadLeft(8, " "c) + "  " + h2.PadLeft(8, " "c) + "  " + h3.PadLeft(8, " "c) + "  " + p5 + "  " + Convert.ToString(td2.Hour) + ":" + Convert.ToString(td2.Minute) + ":" + Convert.ToString(td2.Second) + "." + p1 + vbCrLf
         Else
-            data = data + h1.PadLeft(8, " "c) + "  " + h2.PadLeft(8, " "c) + "  " + h3.PadLeft(8, " "c) + "  " + h4.PadLeft(8, " "c) + p5 + "  " + Convert.ToString(td2.Hour) + ":" + Convert.ToString(td2.Minute) + ":" + Convert.ToString(td2.Second) + "." + p1 + vbCrLf
+            data = data + h1.PadLeft(8, " "c) + "  " + h2.PadLeft(8, " "c) + "  " + h3.PadLeft(8, " "c) + "  " + h4.PadLeft(8, " "c) + "  " + p5 + "  " + Convert.ToString(td2.Hour) + ":" + Convert.ToString(td2.Minute) + ":" + Convert.ToString(td2.Second) + "." + p1 + vbCrLf
         End If
         ReDim txbuff(data.Length - 1)
         txbuff = objEncoder.GetBytes(data)
@@ -446,9 +447,8 @@ Head:
             Exit Function
         End If
 
-        ' GridLong and GridAlt are not compared, so changing only those still gives just a marker.
-        ' A new calendar day forces a full header.
-        If LHI.Survay = txtSurvayName.Text And LHI.Operator = txtOperatorName.Text And LHI.BandWith = ComboBoxBW.Text And LHI.BaseField = tboxBaseField.Text And LHI.Rate = ComboBoxReadTime.Text And LHI.CycleTime = tboxCycleTime.Text And LHI.MagMode = ComboBoxMode.Text And LHI.Year = td.wYear And LHI.Month = td.wMonth And LHI.Day = td.wDay And LHI.GPSOffset = txtGPSOffset.Text And LHI.GridLat = txtLatitude.Text And LHI.NSensor = RadioButton1.Checked Then
+        ' Any change of these settings, or a new calendar day, forces a full header.
+        If LHI.Survay = txtSurvayName.Text And LHI.Operator = txtOperatorName.Text And LHI.BandWith = ComboBoxBW.Text And LHI.BaseField = tboxBaseField.Text And LHI.Rate = ComboBoxReadTime.Text And LHI.CycleTime = tboxCycleTime.Text And LHI.MagMode = ComboBoxMode.Text And LHI.Year = td.wYear And LHI.Month = td.wMonth And LHI.Day = td.wDay And LHI.GPSOffset = txtGPSOffset.Text And LHI.GridLat = txtLatitude.Text And LHI.GridLong = txtLongitude.Text And LHI.GridAlt = txtAltitude.Text And LHI.NSensor = RadioButton1.Checked Then
             FileString("// MARKER: New Start")
             FileHeader = True
             Exit Function

@@ -106,6 +106,8 @@ Public Class MeasuringTests
             Handheld.Eventually(True, Function() app.Text("lblNumH1") = "57001.25")
             Dim panel As Panel = app.Member(Of Panel)("Panel6")
             app.Ui(Sub() app.Member(Of CheckBox)("CheckBoxHC").Checked = True)
+            ' an empty station increment box reads as 0, as everywhere
+            app.SetText("tboxStationInc", "")
             app.Tap(panel, MouseButtons.Left)
             Handheld.Eventually("5", Function() app.Text("tboxLine"))
             app.Ui(Sub() app.Member(Of CheckBox)("CheckBoxHC").Checked = False)
