@@ -56,6 +56,7 @@ Partial Public Class Form1
         Dim NumOfWp As Integer
         Dim fentetixWpFile As String = myStreamReader.ReadLine
         If fentetixWpFile <> "Fentetix Wp File" Then
+            myStreamReader.Close()
             MessageBox.Show("This is not Wp File")
             Exit Sub
         End If
@@ -166,6 +167,7 @@ Partial Public Class Form1
         ' The timer is stopped so no tick reads the port while SelreliaSetupGPS uses it.
         TimerGPS.Enabled = False
         SelreliaSetupGPS(GPSComm.mintHandle, 7)
+        TimerGPS.Enabled = True
 
     End Sub
 
@@ -270,7 +272,7 @@ Partial Public Class Form1
     End Sub
     Private Sub TimerGPS_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGPS.Tick
 
-        Dim markPen As New System.Drawing.Pen(Color.IndianRed)
+        Dim markPen As Pen = Pens.IndianRed
         Dim GPSError As Integer
 
         If SkipFirstGPS = True Then
@@ -496,6 +498,7 @@ Done:
 
         Dim myInput As String = myStreamReader.ReadLine
         If myInput <> "Fentetix Map Registry" Then
+            myStreamReader.Close()
             MessageBox.Show("This is not Map Registry File")
             Exit Sub
         End If
@@ -607,6 +610,7 @@ Done:
         Dim sbrush As New SolidBrush(Color.RoyalBlue)
 
         Dim myFont As New Font(FontFamily.GenericSerif, 8, FontStyle.Bold)
+        If MAPORG IsNot Nothing Then MAPORG.Dispose() : MAP.Dispose() : Mapgrf.Dispose()
         ' Read through a stream, so a name with mixed separators opens as other file calls do.
         MAPORG = New Bitmap(IO.File.OpenRead(MapFile.FileName))
         MAP = New Bitmap(PictureBoxMap.Size.Width, PictureBoxMap.Size.Height)
@@ -657,7 +661,7 @@ Done:
             wpXY(xy) = XX
             wpXY(xy + 1) = YY
             '*************************************
-            Dim sbr As SolidBrush = New SolidBrush(Color.Cyan)
+            Dim sbr As Brush = Brushes.Cyan
             Mapgrf.FillEllipse(sbr, XX - 5, YY - 5, 10, 10)
             Mapgrf.DrawEllipse(myPen3, XX - 6, YY - 6, 12, 12) 'border
             '********************************************
@@ -820,6 +824,7 @@ Done:
         Try
             ImageEditor.BitmapFile.SaveToFile(PictureBoxMap, SaveFile, 16, PictureBoxMap.Size.Width, PictureBoxMap.Size.Height)
         Catch
+            MessageBox.Show("Map NOT saved: " + SaveFile)
         End Try
 
         Cursor.Current = Cursors.Default

@@ -399,11 +399,11 @@ Partial Public Class Form1
                         INT2 = INT2 / scale
                         If INT1 < 0 Then INT1 = INT1 * -1
                         If INT2 < 0 Then INT2 = INT2 * -1
-                        ' The clicked point goes back to map coordinates from the raw e.X and e.Y,
-                        ' with no scale division. The dX and dY datum shift is then subtracted
-                        ' before the lat/lon conversion.
-                        GpsDataReceived.easting = (cMapInfo.TLEasting - e.X * cMapInfo.ResX)
-                        GpsDataReceived.northing = (cMapInfo.TLNorthing - e.Y * cMapInfo.ResY)
+                        ' The clicked point goes back to map coordinates from e.X and e.Y, times
+                        ' the display scale, x growing eastward as on the drawn map. The dX and dY
+                        ' datum shift is then subtracted before the lat/lon conversion.
+                        GpsDataReceived.easting = (cMapInfo.TLEasting + e.X * scale * Math.Abs(cMapInfo.ResX))
+                        GpsDataReceived.northing = (cMapInfo.TLNorthing - e.Y * scale * cMapInfo.ResY)
                         GpsDataReceived.easting = GpsDataReceived.easting - (GpsDataReceived.dX)
                         GpsDataReceived.northing = GpsDataReceived.northing - (GpsDataReceived.dY)
                         SelreliaSetSetupInfo(GpsDataReceived)
@@ -431,14 +431,14 @@ Partial Public Class Form1
                         Mapgrf.DrawImage(bitm, 0, 0)
                         PictureBoxMap.Invalidate()
                         Application.DoEvents()
-                        penato.Dispose()
-                        bitm.Dispose()
                         ' On No, the course start is overwritten with 500 and pushed back through
                         ' SelreliaSetSetupInfo.
                         GpsDataReceived.lat1 = 500
                         GpsDataReceived.lon1 = 500
                         SelreliaSetSetupInfo(GpsDataReceived)
                     End If
+                    penato.Dispose()
+                    bitm.Dispose()
                 End If
             Else : MessageBox.Show("GPS Not Initialized")
             End If
@@ -461,9 +461,10 @@ Partial Public Class Form1
                 Dim y As Integer
                 x = e.X
                 y = e.Y
-                ' The pixel under the stylus becomes map coordinates without scale division.
-                GpsDataReceived.easting = (cMapInfo.TLEasting - x * cMapInfo.ResX)
-                GpsDataReceived.northing = (cMapInfo.TLNorthing - y * cMapInfo.ResY)
+                ' The pixel under the stylus becomes map coordinates, times the display scale,
+                ' x growing eastward as on the drawn map.
+                GpsDataReceived.easting = (cMapInfo.TLEasting + x * scale * Math.Abs(cMapInfo.ResX))
+                GpsDataReceived.northing = (cMapInfo.TLNorthing - y * scale * cMapInfo.ResY)
 
                 ' The "#.00" format drops a leading zero, so 0.5 shows as ".50".
                 tx = Format(GpsDataReceived.easting, "#.00")

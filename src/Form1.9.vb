@@ -6,9 +6,9 @@ Partial Public Class Form1
 
     Public Sub WPUP(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myPenCyan As New SolidBrush(Color.Cyan)
+        Dim myPenCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
-        Dim myPenGreen As New SolidBrush(Color.Red)
+        Dim myPenGreen As Brush = Brushes.Red
 
         rect = New Rectangle
 
@@ -44,8 +44,8 @@ Partial Public Class Form1
     End Sub
     Public Sub WPDOWN(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myPenGreen As New SolidBrush(Color.Red)
-        Dim myPenCyan As New SolidBrush(Color.Cyan)
+        Dim myPenGreen As Brush = Brushes.Red
+        Dim myPenCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
 
         rect = New Rectangle
@@ -138,9 +138,10 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
             If ye < 0 Then ye = ye * -1
             ' From here easting and northing no longer hold the GPS fix. They hold the selected
             ' waypoint's map position minus the dX/dY offset, which SelreliaUTMToLatLon converts.
+            ' As on the drawn map, x grows eastward from the corner whatever the sign of ResX.
             ' lat1/lon1 keep the fix read above.
-            GpsDataReceived.easting = cMapInfo.TLEasting - (xs * cMapInfo.ResX)
-            GpsDataReceived.northing = cMapInfo.TLNorthing - (ys * cMapInfo.ResY)
+            GpsDataReceived.easting = cMapInfo.TLEasting + (xs * scale * Math.Abs(cMapInfo.ResX))
+            GpsDataReceived.northing = cMapInfo.TLNorthing - (ys * scale * cMapInfo.ResY)
             GpsDataReceived.easting = GpsDataReceived.easting - GpsDataReceived.dX
             GpsDataReceived.northing = GpsDataReceived.northing - GpsDataReceived.dY
 
@@ -172,8 +173,6 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
             PictureBoxMap.Invalidate()
             Application.DoEvents()
 
-            myPen.Dispose()
-            mybitmap.Dispose()
             ' 500 lies outside any valid latitude or longitude, so the start point no longer
             ' matches a real position.
             GpsDataReceived.lat1 = 500
@@ -184,6 +183,8 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
             ' course setting.
             BtnWpMode.Text = "WpModeOFF"
         End If
+        myPen.Dispose()
+        mybitmap.Dispose()
 
         Cursor.Current = Cursors.Default
 
@@ -193,9 +194,9 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
         Dim filenameFlash, filename As String
 
         filename = DataStoragePath
-        ' The whole storage path is appended. For example, "\TempMag Data\a.dat" maps to
-        ' "\DiskOnChip\DataBackup\TempMag Data\a.dat".
-        filenameFlash = "\DiskOnChip\DataBackup" + DataStoragePath
+        ' As in BackupDataToFlash, "\TempMag Data" (13 characters) is replaced by the backup
+        ' folder. For example, "\TempMag Data\a.dat" maps to "\DiskOnChip\DataBackup\a.dat".
+        filenameFlash = "\DiskOnChip\DataBackup" + Mid(DataStoragePath, 14)
 
         If DataStoragePath = Nothing Then Exit Sub
 
@@ -209,7 +210,7 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
 
         Par = Mid(filename, 1, 13)
 
-        If Par Like "\DiskOnChip" Then
+        If Par Like "\DiskOnChip*" Or Par Like "/DiskOnChip*" Then
             Exit Sub
         End If
 
@@ -293,7 +294,7 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
 
             Par = Mid(ss, 1, 13)
 
-            If Par Like "\DiskOnChip" Then
+            If Par Like "\DiskOnChip*" Or Par Like "/DiskOnChip*" Then
                 Exit Sub
             End If
 

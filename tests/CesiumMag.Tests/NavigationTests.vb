@@ -23,10 +23,10 @@ Public Class NavigationTests
     End Function
 
     ''' <summary>Writes a waypoint file, a map registry (corner 630000 E, 4833500 N, 1 m a pixel) and a blank map.</summary>
-    Private Shared Sub MakeMapFiles()
+    Private Shared Sub MakeMapFiles(Optional ByVal resX As String = "-1")
         File.WriteAllLines("/DiskOnChip/WP/tower.wpt", {"Fentetix Wp File", "CN Tower", "Waypoints:2", TowerLat & "," & TowerLon, "43.6430,-79.3850"})
         File.WriteAllLines("/DiskOnChip/WP/tower.txt", {"Fentetix Map Registry", "CN Tower block", "UTM zone 17", "SizeX:630", "SizeY:203", "COORD UTM",
-                                                         "TopLeftEasting:630000", "TopLeftNorthing:4833500", "ResX:-1", "ResY:1"})
+                                                         "TopLeftEasting:630000", "TopLeftNorthing:4833500", "ResX:" & resX, "ResY:1"})
         File.WriteAllLines("/DiskOnChip/WP/other.txt", {"Some text"})
         Using blank As New Bitmap(630, 203)
             Using g = Graphics.FromImage(blank)
@@ -126,6 +126,16 @@ Public Class NavigationTests
             Assert.InRange(Gps(app, "lat2"), TowerLat - 0.0001, TowerLat + 0.0001)
             Assert.InRange(Gps(app, "lon2"), TowerLon - 0.0001, TowerLon + 0.0001)
             Handheld.Eventually("WpModeOFF", Function() app.Text("BtnWpMode"))
+            ' a registry giving its resolution as a plain 1 m a pixel draws and aims the same way
+            MakeMapFiles("1")
+            LoadMap(app)
+            app.Tab = 2
+            Assert.Equal(Color.Cyan.ToArgb(), Pixel(app, 84, 62))
+            Handheld.Key(1005)
+            Handheld.Eventually("WpModeON", Function() app.Text("BtnWpMode"))
+            Handheld.Key(1009)
+            Assert.Equal("Keep this course?", Handheld.Answer("Yes"))
+            Assert.InRange(Gps(app, "lon2"), TowerLon - 0.0001, TowerLon + 0.0001)
         End Using
     End Sub
 
@@ -208,7 +218,13 @@ Public Class NavigationTests
             MakeMapFiles()
             LoadMap(app)
             app.Tab = 2
-            Handheld.Click(app.Member(Of Button)("btnFileMeasureMap"))
+            ' a save that fails says so
+            Dim save As Button = app.Member(Of Button)("btnFileMeasureMap")
+            Handheld.Click(save)
+            Handheld.ChooseFile("/DiskOnChip/WP/tower.bmp/saved.bmp")
+            Assert.Equal("Map NOT saved: /DiskOnChip/WP/tower.bmp/saved.bmp", Handheld.Answer("OK"))
+            Handheld.WaitUntil(Function() app.Ui(Function() save.Visible), "the save button stayed hidden")
+            Handheld.Click(save)
             Handheld.ChooseFile("/DiskOnChip/WP/saved.bmp")
             Handheld.WaitUntil(Function() File.Exists("/DiskOnChip/WP/saved.bmp") AndAlso New FileInfo("/DiskOnChip/WP/saved.bmp").Length = 54 + 630 * 2 * 203, "no map saved")
             Dim bmp = File.ReadAllBytes("/DiskOnChip/WP/saved.bmp")

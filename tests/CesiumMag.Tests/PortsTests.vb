@@ -74,7 +74,7 @@ Public Class PortsTests
     End Sub
 
     <Fact>
-    Public Sub SyncGpsHooksThePulseAndRestartsTheTimerAndPpsCheckStopsIt()
+    Public Sub SyncGpsHooksThePulseAndRestartsTheTimerAndSoDoesPpsCheck()
         Using app As New Handheld()
             app.Tab = 4
             Dim receiver As New Devices(Readings, Devices.Walk)
@@ -94,7 +94,7 @@ Public Class PortsTests
                 Handheld.Eventually("12:00:00.00 GMT", Function() app.Text("txtBoxUTC"))
                 ' the designer keeps PPS check hidden, so its Click is raised directly
                 Handheld.Raise(app.Member(Of Button)("btnPPSCheck"), "OnClick", EventArgs.Empty)
-                Assert.False(app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerGPS").Enabled))
+                Assert.True(app.Ui(Function() app.Member(Of Windows.Forms.Timer)("TimerGPS").Enabled))
             End Using
         End Using
     End Sub
