@@ -44,8 +44,9 @@ Public Class FormGraphicRecall
             txtFile.InitialDirectory = "\DiskOnChip\DataBackup"
 
         End If
-        txtFile.ShowDialog()
+        If txtFile.ShowDialog() = DialogResult.Cancel Then Exit Sub
         If txtFile.FileName = "" Then Exit Sub
+        If sr IsNot Nothing Then sr.Close()
         sr = New System.IO.StreamReader(txtFile.FileName)
 
     End Sub
@@ -81,7 +82,7 @@ Public Class FormGraphicRecall
         G2xstart = 0
         F1xstart = 0
 
-        grf.FillRectangle(New SolidBrush(Color.Cyan), 0, 0, PanelGraph.Size.Width, PanelGraph.Size.Height)
+        grf.FillRectangle(Brushes.Cyan, 0, 0, PanelGraph.Size.Width, PanelGraph.Size.Height)
         grf.DrawRectangle(myPen2, 1, 1, PanelGraph.Size.Width - 2, PanelGraph.Size.Height - 2)
         grf.DrawLine(myPen2, 0, F1ystart, PanelGraph.Size.Width - 1, F1ystart)
 
@@ -104,7 +105,9 @@ Public Class FormGraphicRecall
 
     Private Sub PanelGraph_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles PanelGraph.DoubleClick
 
-        If sr Is Nothing Then
+        If sr Is Nothing OrElse sr.BaseStream Is Nothing Then
+            ' A closed reader is let go, so the pointer leaves the prompt in place.
+            sr = Nothing
             StatusBar1.Text = "MUST OPEN FILE"
             Exit Sub
         End If
@@ -207,7 +210,7 @@ aa:
         PanelGraph.Invalidate()
         PanelScopeSetup.Enabled = True
         ' The stream is closed only at end of file, so after a full screen of 635 samples the next
-        ' double-click carries on from the next unread line.
+        ' double-click carries on from the next unread line; after the end it asks for a file.
         If ss Is Nothing = True Then sr.Close()
     End Sub
 

@@ -43,10 +43,9 @@ Public Class FormReadFile
         ' The first page replaces what the box shows.
         txtboxReadFile.Text = Nothing
 
-        ' sr stays open after the first page so Next Page continues from where this read stopped.
-        sr = New StreamReader(ofd1.FileName, System.Text.Encoding.ASCII)
-
         Try
+            ' sr stays open after the first page so Next Page continues from where this read stopped.
+            sr = New StreamReader(ofd1.FileName, System.Text.Encoding.ASCII)
             Do
                 line = sr.ReadLine
                 numlines += 1
@@ -54,6 +53,7 @@ Public Class FormReadFile
             Loop Until line Is Nothing Or numlines = 50
         Catch
             txtboxReadFile.Text = "The file could not be read:"
+            btnOpenFile.Show()
         End Try
 
     End Sub

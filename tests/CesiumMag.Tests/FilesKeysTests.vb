@@ -220,7 +220,15 @@ Public Class FilesKeysTests
             Dim box As TextBox = CType(Handheld.Get(reader, "txtboxReadFile"), TextBox)
             Handheld.Click(CType(Handheld.Get(reader, "btnNextBlockRead"), Button))
             Handheld.Eventually("MUST OPEN THE FILE TO READ FROM", Function() CStr(reader.Invoke(Function() box.Text)))
-            Handheld.Click(CType(Handheld.Get(reader, "btnOpenFile"), Button))
+            ' a file held locked can't be read, and Open File comes back for another
+            Dim open As Button = CType(Handheld.Get(reader, "btnOpenFile"), Button)
+            Using locked As New FileStream("/tmp/reader.txt", FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+                Handheld.Click(open)
+                Handheld.ChooseFile("/tmp/reader.txt")
+                Handheld.Eventually("The file could not be read:", Function() CStr(reader.Invoke(Function() box.Text)))
+            End Using
+            Handheld.WaitUntil(Function() CBool(reader.Invoke(Function() open.Visible)), "Open File stayed hidden")
+            Handheld.Click(open)
             Handheld.ChooseFile("/tmp/reader.txt")
             Handheld.Eventually(True, Function() CStr(reader.Invoke(Function() box.Text)).EndsWith("line 50" & vbCrLf))
             Assert.StartsWith("line 1" & vbCrLf, CStr(reader.Invoke(Function() box.Text)))
