@@ -611,8 +611,11 @@ Done:
 
         Dim myFont As New Font(FontFamily.GenericSerif, 8, FontStyle.Bold)
         If MAPORG IsNot Nothing Then MAPORG.Dispose() : MAP.Dispose() : Mapgrf.Dispose()
-        ' Read through a stream, so a name with mixed separators opens as other file calls do.
-        MAPORG = New Bitmap(IO.File.OpenRead(MapFile.FileName))
+        ' Read through a stream, so a name with mixed separators opens as other file calls do, into
+        ' a copy, so the file is not held open.
+        Using mapStream As IO.Stream = IO.File.OpenRead(MapFile.FileName), original As New Bitmap(mapStream)
+            MAPORG = New Bitmap(original)
+        End Using
         MAP = New Bitmap(PictureBoxMap.Size.Width, PictureBoxMap.Size.Height)
         Mapgrf = Graphics.FromImage(MAP)
         Dim rec3 As Drawing.Rectangle
