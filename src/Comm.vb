@@ -387,7 +387,8 @@ Partial Module Module2
         End Property
         ''' <summary>
         ''' A number of 0 reads up to InputLen bytes, and the string holds the bytes that came. When
-        ''' the port is closed nothing is read and the function returns Nothing. Bytes above &amp;H7F decode as "?".
+        ''' the port is closed nothing is read and the function returns Nothing. Bytes above &amp;H7F
+        ''' decode as "?".
         ''' </summary>
         Public Function Input(Optional ByVal number As Integer = 0) _
            As String

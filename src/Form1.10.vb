@@ -292,7 +292,7 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, 8)
         '- get a sentence
         Dim gpsData As String = GPSComm.Input(146)
 
-        ' - is it an NMEA sentence (if not get the next one); fewer than eight characters are not
+        ' - is it an NMEA sentence (if not get the next one); a read of under eight characters is not
         If Len(gpsData) < 8 Then GoTo Start
         If gpsData(0) <> "$" Then GoTo Start
         If gpsData(1) <> "G" Then GoTo Start

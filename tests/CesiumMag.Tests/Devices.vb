@@ -22,25 +22,23 @@ Public Class Devices
 
     ''' <summary>Sends text to the magnetometer as the program does and returns its answer.</summary>
     Public Shared Function AskMagnetometer(ByVal text As String) As String
-        Dim shell = Process.Start(New ProcessStartInfo("/bin/sh", "-c ""stty -F COM2 raw -echo; exec 3<>COM2; printf '" & text & "' >&3; timeout 0.5 cat <&3""") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim answer = shell.StandardOutput.ReadToEnd()
-        shell.WaitForExit()
-        Return answer
+        Return Shell("stty -F COM2 raw -echo; exec 3<>COM2; printf '" & text & "' >&3; timeout 0.5 cat <&3")
     End Function
 
     ''' <summary>What stty tells of the magnetometer's line: "speed" its speed, "-a" all its settings.</summary>
     Public Shared Function Stty(ByVal query As String) As String
-        Return Shell("stty -F COM2 " & query)
+        Return Shell("stty -F COM2 " & query).Trim()
     End Function
 
     ''' <summary>How many descriptors of this process are open on the magnetometer's line.</summary>
     Public Shared Function OpenHere() As Integer
-        Return CInt(Shell("ls -l /proc/" & Process.GetCurrentProcess().Id & "/fd | grep -c -- '-> '$(readlink -f COM2)'$'"))
+        Return CInt(Shell("ls -l /proc/" & Process.GetCurrentProcess().Id & "/fd | grep -c -- '-> '$(readlink -f COM2)'$'").Trim())
     End Function
 
+    ''' <summary>Runs a command in sh and returns what it printed, as it printed it.</summary>
     Private Shared Function Shell(ByVal command As String) As String
         Dim sh = Process.Start(New ProcessStartInfo("/bin/sh", "-c """ & command & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim answer = sh.StandardOutput.ReadToEnd().Trim()
+        Dim answer = sh.StandardOutput.ReadToEnd()
         sh.WaitForExit()
         Return answer
     End Function
