@@ -64,37 +64,41 @@ Partial Public Class Form1
         Dim Stemp() As String
         Dim lineText As String
 
-        lineText = myStreamReader.ReadLine
-        lineText = myStreamReader.ReadLine
-
-
-        Stemp = Split(lineText, ":")
-
-        NumOfWp = Convert.ToInt32(Stemp(1))
-        cMapInfo.NumOfWp = NumOfWp
-        I = 0
-
-
-        NumOfWp = NumOfWp * 2
-        Do Until I = NumOfWp
-
+        Try
+            lineText = myStreamReader.ReadLine
             lineText = myStreamReader.ReadLine
 
-            ' Reading stops at end of file. Slots beyond the last point read keep whatever they
-            ' held before.
-            If lineText = Nothing Then
-                Exit Do
-            End If
 
-            Stemp = Split(lineText, ",")
+            Stemp = Split(lineText, ":")
+
+            NumOfWp = Convert.ToInt32(Stemp(1))
+            cMapInfo.NumOfWp = NumOfWp
+            I = 0
 
 
-            wpoints(I) = Convert.ToDouble(Stemp(0))
-            wpoints(I + 1) = Convert.ToDouble(Stemp(1))
+            NumOfWp = NumOfWp * 2
+            Do Until I = NumOfWp
 
-            I = I + 2
+                lineText = myStreamReader.ReadLine
 
-        Loop
+                ' Reading stops at end of file. Slots beyond the last point read keep whatever they
+                ' held before.
+                If lineText = Nothing Then
+                    Exit Do
+                End If
+
+                Stemp = Split(lineText, ",")
+
+
+                wpoints(I) = Convert.ToDouble(Stemp(0))
+                wpoints(I + 1) = Convert.ToDouble(Stemp(1))
+
+                I = I + 2
+
+            Loop
+        Catch
+            MessageBox.Show("This is not Wp File")
+        End Try
         myStreamReader.Close()
 
         '********************************************************
@@ -504,67 +508,71 @@ Done:
         End If
 
         Dim Stemp() As String
-        myInput = myStreamReader.ReadLine
-        myInput = myStreamReader.ReadLine
-        myInput = myStreamReader.ReadLine
+        Try
+            myInput = myStreamReader.ReadLine
+            myInput = myStreamReader.ReadLine
+            myInput = myStreamReader.ReadLine
 
 
-        Stemp = Split(myInput, ":")
-        cMapInfo.SizeX = Convert.ToInt32(Stemp(1))
-        myInput = myStreamReader.ReadLine
+            Stemp = Split(myInput, ":")
+            cMapInfo.SizeX = Convert.ToInt32(Stemp(1))
+            myInput = myStreamReader.ReadLine
 
-        Stemp = Split(myInput, ":")
-        cMapInfo.SizeY = Convert.ToInt32(Stemp(1))
-        myInput = myStreamReader.ReadLine
+            Stemp = Split(myInput, ":")
+            cMapInfo.SizeY = Convert.ToInt32(Stemp(1))
+            myInput = myStreamReader.ReadLine
 
-        Dim typ As String = myInput
-        myInput = myStreamReader.ReadLine
-        Stemp = Split(myInput, ":")
-        cMapInfo.TLEasting = Convert.ToDouble(Stemp(1))
-
-        myInput = myStreamReader.ReadLine
-        Stemp = Split(myInput, ":")
-        cMapInfo.TLNorthing = Convert.ToDouble(Stemp(1))
-        ' For lat/lon maps the easting line holds the longitude and the northing line the
-        ' latitude; both are turned into UTM here so the rest of the code works in metres.
-        If typ = "COORD LATLON" Then
-            GpsDataReceived.Datum = 24
-            SelreliaSetSetupInfo(GpsDataReceived)
-            GpsDataReceived.Lat = cMapInfo.TLNorthing
-            GpsDataReceived.Lon = cMapInfo.TLEasting
-            SelreliaLatLonToUTM(GpsDataReceived)
-            cMapInfo.TLEasting = GpsDataReceived.easting
-            cMapInfo.TLNorthing = GpsDataReceived.northing
-        End If
-
-        myInput = myStreamReader.ReadLine
-        Stemp = Split(myInput, ":")
-        cMapInfo.ResX = Convert.ToDouble(Stemp(1))
-        ' File resolution is per image pixel and is rescaled to per picture box pixel. A 1000 px
-        ' wide image at 0.5 m/px shown 240 px wide gives 0.5 * 1000 / 240 = 2.083 m per screen
-        ' pixel.
-        cMapInfo.ResX = cMapInfo.ResX * (cMapInfo.SizeX / PictureBoxMap.Width)
-
-        myInput = myStreamReader.ReadLine
-        Stemp = Split(myInput, ":")
-        cMapInfo.ResY = Convert.ToDouble(Stemp(1))
-        cMapInfo.ResY = cMapInfo.ResY * (cMapInfo.SizeY / PictureBoxMap.Height)
-
-        If typ = "COORD LATLON" Then
+            Dim typ As String = myInput
             myInput = myStreamReader.ReadLine
             Stemp = Split(myInput, ":")
-            GpsDataReceived.Lon = Convert.ToDouble(Stemp(1))
+            cMapInfo.TLEasting = Convert.ToDouble(Stemp(1))
 
             myInput = myStreamReader.ReadLine
             Stemp = Split(myInput, ":")
-            GpsDataReceived.Lat = Convert.ToDouble(Stemp(1))
-            SelreliaLatLonToUTM(GpsDataReceived)
-            ' For lat/lon maps the file resolutions are replaced by the UTM span between the two
-            ' corners over the box size. Easting grows eastward, so ResX comes out negative for a
-            ' second corner east of the top-left.
-            cMapInfo.ResX = (cMapInfo.TLEasting - GpsDataReceived.easting) / PictureBoxMap.Width
-            cMapInfo.ResY = (cMapInfo.TLNorthing - GpsDataReceived.northing) / PictureBoxMap.Height
-        End If
+            cMapInfo.TLNorthing = Convert.ToDouble(Stemp(1))
+            ' For lat/lon maps the easting line holds the longitude and the northing line the
+            ' latitude; both are turned into UTM here so the rest of the code works in metres.
+            If typ = "COORD LATLON" Then
+                GpsDataReceived.Datum = 24
+                SelreliaSetSetupInfo(GpsDataReceived)
+                GpsDataReceived.Lat = cMapInfo.TLNorthing
+                GpsDataReceived.Lon = cMapInfo.TLEasting
+                SelreliaLatLonToUTM(GpsDataReceived)
+                cMapInfo.TLEasting = GpsDataReceived.easting
+                cMapInfo.TLNorthing = GpsDataReceived.northing
+            End If
+
+            myInput = myStreamReader.ReadLine
+            Stemp = Split(myInput, ":")
+            cMapInfo.ResX = Convert.ToDouble(Stemp(1))
+            ' File resolution is per image pixel and is rescaled to per picture box pixel. A 1000 px
+            ' wide image at 0.5 m/px shown 240 px wide gives 0.5 * 1000 / 240 = 2.083 m per screen
+            ' pixel.
+            cMapInfo.ResX = cMapInfo.ResX * (cMapInfo.SizeX / PictureBoxMap.Width)
+
+            myInput = myStreamReader.ReadLine
+            Stemp = Split(myInput, ":")
+            cMapInfo.ResY = Convert.ToDouble(Stemp(1))
+            cMapInfo.ResY = cMapInfo.ResY * (cMapInfo.SizeY / PictureBoxMap.Height)
+
+            If typ = "COORD LATLON" Then
+                myInput = myStreamReader.ReadLine
+                Stemp = Split(myInput, ":")
+                GpsDataReceived.Lon = Convert.ToDouble(Stemp(1))
+
+                myInput = myStreamReader.ReadLine
+                Stemp = Split(myInput, ":")
+                GpsDataReceived.Lat = Convert.ToDouble(Stemp(1))
+                SelreliaLatLonToUTM(GpsDataReceived)
+                ' For lat/lon maps the file resolutions are replaced by the UTM span between the two
+                ' corners over the box size. Easting grows eastward, so ResX comes out negative for a
+                ' second corner east of the top-left.
+                cMapInfo.ResX = (cMapInfo.TLEasting - GpsDataReceived.easting) / PictureBoxMap.Width
+                cMapInfo.ResY = (cMapInfo.TLNorthing - GpsDataReceived.northing) / PictureBoxMap.Height
+            End If
+        Catch
+            MessageBox.Show("This is not Map Registry File")
+        End Try
 
         myStreamReader.Close()
 

@@ -78,6 +78,15 @@ Public Class NavigationTests
             Handheld.Click(app.Member(Of Button)("btnOpenMapInfo"))
             Handheld.ChooseFile("/DiskOnChip/WP/other.txt")
             Assert.Equal("This is not Map Registry File", Handheld.Answer("OK"))
+            ' a malformed line after the header is refused the same way, and the program goes on
+            File.WriteAllLines("/DiskOnChip/WP/bad.wpt", {"Fentetix Wp File", "CN Tower", "Waypoints:1", "43.6430;-79.3850"})
+            Handheld.Click(app.Member(Of Button)("btnOpenWpFile"))
+            Handheld.ChooseFile("/DiskOnChip/WP/bad.wpt")
+            Assert.Equal("This is not Wp File", Handheld.Answer("OK"))
+            File.WriteAllLines("/DiskOnChip/WP/bad.txt", {"Fentetix Map Registry", "CN Tower block", "UTM zone 17", "SizeX:630", "SizeY:abc"})
+            Handheld.Click(app.Member(Of Button)("btnOpenMapInfo"))
+            Handheld.ChooseFile("/DiskOnChip/WP/bad.txt")
+            Assert.Equal("This is not Map Registry File", Handheld.Answer("OK"))
             LoadMap(app)
             ' 630084 E, 4833438 N lies 84 px right of and 62 px below the corner
             Assert.Equal(Color.Cyan.ToArgb(), Pixel(app, 84, 62))
