@@ -666,7 +666,7 @@ Partial Class Form1
         'txtAltitude
         '
         Me.txtAltitude.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular)
-        Me.txtAltitude.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 109)
+        Me.txtAltitude.Location = New System.Drawing.Point(200, 109)
         Me.txtAltitude.MaxLength = 9
         Me.txtAltitude.Name = "txtAltitude"
         Me.txtAltitude.Size = New System.Drawing.Size(72, 19)
@@ -1511,7 +1511,7 @@ Partial Class Form1
         'lblNumH3
         '
         Me.lblNumH3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.lblNumH3.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 8)
+        Me.lblNumH3.Location = New System.Drawing.Point(200, 8)
         Me.lblNumH3.Name = "lblNumH3"
         Me.lblNumH3.Size = New System.Drawing.Size(64, 16)
         Me.lblNumH3.TextAlign = System.Drawing.ContentAlignment.TopRight
@@ -1705,7 +1705,7 @@ Partial Class Form1
         'lblGraphH3
         '
         Me.lblGraphH3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.lblGraphH3.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 5)
+        Me.lblGraphH3.Location = New System.Drawing.Point(200, 5)
         Me.lblGraphH3.Name = "lblGraphH3"
         Me.lblGraphH3.Size = New System.Drawing.Size(64, 16)
         Me.lblGraphH3.Text = "57000.01"
@@ -1932,7 +1932,7 @@ Partial Class Form1
         'txtBoxUTC
         '
         Me.txtBoxUTC.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.txtBoxUTC.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 6)
+        Me.txtBoxUTC.Location = New System.Drawing.Point(200, 6)
         Me.txtBoxUTC.Name = "txtBoxUTC"
         Me.txtBoxUTC.ReadOnly = True
         Me.txtBoxUTC.Size = New System.Drawing.Size(152, 21)
@@ -1954,7 +1954,7 @@ Partial Class Form1
         'txtBoxLat
         '
         Me.txtBoxLat.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.txtBoxLat.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 29)
+        Me.txtBoxLat.Location = New System.Drawing.Point(200, 29)
         Me.txtBoxLat.MaxLength = 15
         Me.txtBoxLat.Name = "txtBoxLat"
         Me.txtBoxLat.ReadOnly = True
@@ -1977,7 +1977,7 @@ Partial Class Form1
         'txtBoxLong
         '
         Me.txtBoxLong.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.txtBoxLong.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 52)
+        Me.txtBoxLong.Location = New System.Drawing.Point(200, 52)
         Me.txtBoxLong.MaxLength = 15
         Me.txtBoxLong.Name = "txtBoxLong"
         Me.txtBoxLong.ReadOnly = True
@@ -2010,7 +2010,7 @@ Partial Class Form1
         'txtBoxSat
         '
         Me.txtBoxSat.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Bold)
-        Me.txtBoxSat.Location = New System.Drawing.Point(kSplashUpdateInterval_ms, 121)
+        Me.txtBoxSat.Location = New System.Drawing.Point(200, 121)
         Me.txtBoxSat.Name = "txtBoxSat"
         Me.txtBoxSat.Size = New System.Drawing.Size(32, 21)
         Me.txtBoxSat.TabIndex = 5
@@ -2294,7 +2294,7 @@ Partial Class Form1
         Me.Label58.Font = New System.Drawing.Font("Tahoma", 8.0!, CType((System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Underline), System.Drawing.FontStyle))
         Me.Label58.Location = New System.Drawing.Point(8, 49)
         Me.Label58.Name = "Label58"
-        Me.Label58.Size = New System.Drawing.Size(kSplashUpdateInterval_ms, 16)
+        Me.Label58.Size = New System.Drawing.Size(200, 16)
         Me.Label58.Text = "Local To WGS84 Parameters"
         '
         'Label52

@@ -101,7 +101,7 @@ Partial Public Class Form1
             GpsDataReceived.BackFromSleep = 0
             SelreliaSetSetupInfo(GpsDataReceived)
 
-            TimerMeasur.Interval = kSplashUpdateInterval_ms
+            TimerMeasur.Interval = 200
 
             TimerMeasur.Enabled = True
             Return True
@@ -317,7 +317,7 @@ MeasureCommon:
         End If
 
         If TabControl1.SelectedIndex = 3 Then
-            If ReadTime < kSplashUpdateInterval_ms Then
+            If ReadTime < 200 Then
                 TimerMeasur.Interval = 1000
             End If
         End If
