@@ -17,16 +17,7 @@ Partial Public Class Form1
 
 
 
-#Region " 3. COMMAND HANDLING "
-    ' ==================================
-    ' MARK: 3. COMMAND HANDLING
-    ' ==================================
-
-
-    ' 3A. COMMAND HANDLING
-    ' ==================================
-    ' MARK: 3A Starting measure
-    ' ==================================
+#Region " COMMAND HANDLING "
 
     Public Function MeasureGraphicOrNumericStartStop() As Boolean
         '############################Starting measure#######################################
@@ -503,8 +494,6 @@ MeasurDone:
     Public Function MeasurGraphic() As Boolean
         Dim temp2 As Double
 
-        ' MARK: GRAPHIC
-
         '################################################################################Graphic
         '################################################################################Graphic
         '################################################################################Graphic
@@ -833,10 +822,6 @@ MeasurDone:
         G2xstart = 0
         grf.DrawLine(myPen3, 0, G2ystart, PanelGraph.Size.Width - 1, G2ystart)
     End Function
-
-    ' ==============================
-    ' MARK: End of  # GRAPHIC #
-    ' ==============================
 
     Function GetFraction(ByVal num As Double) As Double
         Dim Fraction As Double
