@@ -572,9 +572,8 @@ Partial Module Module2
 
 
                 If handle <> INVALID_HANDLE_VALUE Then
-                    ' &H4 Or &H8 equals PURGE_TXCLEAR Or PURGE_RXCLEAR. It discards anything
-                    ' already queued before the port is configured.
-                    intRetVal = PurgeComm(handle, &H4 Or &H8)
+                    ' It discards anything already queued before the port is configured.
+                    intRetVal = PurgeComm(handle, PURGE_TXCLEAR Or PURGE_RXCLEAR)
                     ' Starting from the driver's current state keeps any field not set below at
                     ' its existing value.
                     intRetVal = GetCommState(handle, udtDCB)

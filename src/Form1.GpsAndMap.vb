@@ -282,7 +282,7 @@ Partial Public Class Form1
         If SkipFirstGPS = True Then
 ' Start is also the target of every rejected sentence. Jumping here discards buffered input,
 ' clears SkipFirstGPS and ends the tick, so the next tick reads fresh data.
-Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, 8)
+Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEAR)
             SkipFirstGPS = False
             GPSError = 0
             GoTo Done
@@ -366,9 +366,8 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, 8)
             Exit Sub
         End Try
 
-        ' Per the Win32 PurgeComm flags, 8 clears the receive buffer and 12 clears the transmit
-        ' buffer as well, so every tick starts from new sentences.
-        Module2.Comm.PurgeComm(GPSComm.mintHandle, 12)
+        ' Both buffers are cleared, so every tick starts from new sentences.
+        Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_TXCLEAR Or Module2.Comm.PURGE_RXCLEAR)
         If CheckBoxGPSMAPView.CheckState <> CheckState.Unchecked Then
 
             ' The map bitmap is created once from the picture box image and never redrawn, so
