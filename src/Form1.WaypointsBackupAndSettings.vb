@@ -6,9 +6,9 @@ Partial Public Class Form1
 
     Public Sub WPUP(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myPenCyan As Brush = Brushes.Cyan
+        Dim myBrushCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
-        Dim myPenGreen As Brush = Brushes.Red
+        Dim myBrushRed As Brush = Brushes.Red
 
         rect = New Rectangle
 
@@ -20,7 +20,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myPenCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(myBrushCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         ' Only the 10x10 area around the marker is redrawn.
         PictureBoxMap.Invalidate(rect)
 
@@ -35,7 +35,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myPenGreen, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(myBrushRed, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
@@ -44,8 +44,8 @@ Partial Public Class Form1
     End Sub
     Public Sub WPDOWN(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myPenGreen As Brush = Brushes.Red
-        Dim myPenCyan As Brush = Brushes.Cyan
+        Dim myBrushRed As Brush = Brushes.Red
+        Dim myBrushCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
 
         rect = New Rectangle
@@ -57,7 +57,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myPenCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(myBrushCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
 
         ' Stepping back from the first pair jumps past the end so the -= 2 below lands on the last
@@ -75,7 +75,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myPenGreen, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(myBrushRed, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
