@@ -321,7 +321,6 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
 
         End If
 
-        Dim lat As Double
         '- display values extracted from the valid sentence on the GPS form
         Try
             ' The "$GP" check passed, so index 3 is the first letter of the sentence type. For a
@@ -329,10 +328,8 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
             ' 8 and altitude 9.
             If gpsData(3) <> "R" Then
                 txtBoxUTC.Text = gpsDataParts(1).Substring(0, 2) & ":" & gpsDataParts(1).Substring(2, 2) & ":" & gpsDataParts(1).Substring(4) & " GMT"
-                lat = GPSToDecimalDegrees(gpsDataParts(2), gpsDataParts(3))
-                txtBoxLat.Text = lat.ToString()
-                lat = GPSToDecimalDegrees(gpsDataParts(4), gpsDataParts(5))
-                txtBoxLong.Text = lat.ToString()
+                txtBoxLat.Text = GPSToDecimalDegrees(gpsDataParts(2), gpsDataParts(3)).ToString()
+                txtBoxLong.Text = GPSToDecimalDegrees(gpsDataParts(4), gpsDataParts(5)).ToString()
                 txtBoxAlt.Text = gpsDataParts(9)
                 txtBoxSat.Text = gpsDataParts(7)
                 txtBoxHDOP.Text = gpsDataParts(8)
@@ -342,10 +339,8 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
                 ' the GGA fields are used from index 12 on (time 12, latitude 13/14, longitude
                 ' 15/16, quality 17, satellites 18, HDOP 19, altitude 20).
                 txtBoxUTC.Text = gpsDataParts(12).Substring(0, 2) & ":" & gpsDataParts(12).Substring(2, 2) & ":" & gpsDataParts(12).Substring(4) & " GMT"
-                lat = GPSToDecimalDegrees(gpsDataParts(13), gpsDataParts(14))
-                txtBoxLat.Text = lat.ToString()
-                lat = GPSToDecimalDegrees(gpsDataParts(15), gpsDataParts(16))
-                txtBoxLong.Text = lat.ToString()
+                txtBoxLat.Text = GPSToDecimalDegrees(gpsDataParts(13), gpsDataParts(14)).ToString()
+                txtBoxLong.Text = GPSToDecimalDegrees(gpsDataParts(15), gpsDataParts(16)).ToString()
                 txtBoxAlt.Text = gpsDataParts(20)
                 txtboxgpsqual.Text = gpsDataParts(17)
                 txtBoxSat.Text = gpsDataParts(18)
@@ -380,8 +375,8 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
 
             End If
 
-            Dim ysize As Integer
-            Dim xsize As Integer
+            Dim column As Integer
+            Dim row As Integer
             Const BitMapyd As Double = 90
             Const BitMapxd As Double = 180 * -1
 
@@ -390,33 +385,33 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
 
             ' This is a plate carree world map with 1.063 px per degree: the row comes from 90 -
             ' lat and the column from lon + 180. For lat 45, lon 10 the row is 48 and the column
-            ' is 202. The names are swapped: xsize holds the row and ysize the column.
-            xsize = (GpsDataReceived.Lat - BitMapyd) * (grid_s * -1)
-            ysize = (GpsDataReceived.Lon - BitMapxd) * grid_s
+            ' is 202.
+            row = (GpsDataReceived.Lat - BitMapyd) * (grid_s * -1)
+            column = (GpsDataReceived.Lon - BitMapxd) * grid_s
 
             Dim z As Integer
             ' The crosshair arms reach 12 px from the fix, so the fix must lie at least that far
             ' inside the bitmap.
             For z = 0 To 10 Step 1
-                GPSVIEWMAP.SetPixel(ysize + z, xsize, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize + z + 1, xsize, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize + z + 2, xsize, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize - z, xsize, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize - z - 1, xsize, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize - z - 2, xsize, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column + z, row, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column + z + 1, row, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column + z + 2, row, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column - z, row, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column - z - 1, row, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column - z - 2, row, Color.DarkRed)
 
-                GPSVIEWMAP.SetPixel(ysize, xsize + z, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize + z + 1, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize + z + 2, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize - z, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize - z - 1, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize - z - 2, Color.DarkRed)
-                GPSVIEWMAP.SetPixel(ysize, xsize - z - 1, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row + z, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row + z + 1, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row + z + 2, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row - z, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row - z - 1, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row - z - 2, Color.DarkRed)
+                GPSVIEWMAP.SetPixel(column, row - z - 1, Color.DarkRed)
             Next
 
-            GPSVIEWMAPgrf.DrawEllipse(markPen, ysize - 10, xsize - 10, 20, 20)
-            GPSVIEWMAPgrf.DrawEllipse(markPen, ysize - 11, xsize - 11, 22, 22)
-            GPSVIEWMAPgrf.DrawEllipse(markPen, ysize - 12, xsize - 12, 24, 24)
+            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 10, row - 10, 20, 20)
+            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 11, row - 11, 22, 22)
+            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 12, row - 12, 24, 24)
 
             PictureBoxGPSview.Invalidate()
 
@@ -445,13 +440,10 @@ Done:
             ' NMEA gives angles as ddmm.mmmm (dddmm.mmmm for longitude). For "4807.038","N" this
             ' gives DegreesF 0.038, Minutes 07 and Degrees 48, so the result is 48 + 7.038/60 =
             ' 48.1173.
-            Dim S As String = DM.Substring(DM.IndexOf("."))
             DegreesF = Convert.ToDouble(DM.Substring(DM.IndexOf(".")))
 
-            S = DM.Substring(DM.IndexOf(".") - 2, 2)
             Minutes = Convert.ToDouble(DM.Substring(DM.IndexOf(".") - 2, 2))
 
-            S = DM.Substring(0, DM.IndexOf(".") - 2)
             Degrees = Convert.ToDouble(DM.Substring(0, DM.IndexOf(".") - 2))
 
 
