@@ -552,7 +552,7 @@ Partial Public Class Form1
     ''' sensor label is touched.
     ''' </summary>
     Public Function MeasurNumeric() As Boolean
-        Dim Tellen As Double
+        Dim Gradient As Double
         If CheckBoxMapNav.Checked Then
             TimerMapNavSub()
         End If
@@ -576,8 +576,8 @@ Partial Public Class Form1
             lblNoise1.Text = Format(Noise, "###0.00")
             lblNumH1.Text = h1
             lblNumH2.Text = h2
-            Tellen = Convert.ToDouble(h2) - Convert.ToDouble(h1)
-            lblGrad12.Text = Format(Tellen, "####0.00")
+            Gradient = Convert.ToDouble(h2) - Convert.ToDouble(h1)
+            lblGrad12.Text = Format(Gradient, "####0.00")
             lblNumH2.Visible = True
             lblGrad12.Visible = True
         End If
@@ -589,8 +589,8 @@ Partial Public Class Form1
             lblNumH2.Text = h2
             lblNumH3.Text = h3
             lblNumH4.Text = ""
-            Tellen = Convert.ToDouble(h2) - Convert.ToDouble(h1)
-            lblGrad12.Text = Format(Tellen, "####0.00")
+            Gradient = Convert.ToDouble(h2) - Convert.ToDouble(h1)
+            lblGrad12.Text = Format(Gradient, "####0.00")
         End If
         If RadioButton4.Checked Then
             lblNoise2.Text = lblNoise1.Text
@@ -599,10 +599,10 @@ Partial Public Class Form1
             lblNumH2.Text = h2
             lblNumH3.Text = h3
             lblNumH4.Text = h4
-            Tellen = Convert.ToDouble(h2) - Convert.ToDouble(h1)
-            lblGrad12.Text = Format(Tellen, "####0.00")
-            Tellen = Convert.ToDouble(h4) - Convert.ToDouble(h3)
-            lblGrad34.Text = Format(Tellen, "####0.00")
+            Gradient = Convert.ToDouble(h2) - Convert.ToDouble(h1)
+            lblGrad12.Text = Format(Gradient, "####0.00")
+            Gradient = Convert.ToDouble(h4) - Convert.ToDouble(h3)
+            lblGrad34.Text = Format(Gradient, "####0.00")
         End If
 
 
@@ -764,9 +764,9 @@ Partial Public Class Form1
             If GraphDataIndex = Nothing Then
                 GraphDataIndex = 0
             End If
-            ' SelectedIndex reports -1 when nothing is selected, and 716 stores that, so -1 is
-            ' reset here. The stored index must also still fit the new list, because it is kept
-            ' across mode changes.
+            ' SelectedIndex reports -1 when nothing is selected, and the graph data handler stores
+            ' that, so -1 is reset here. The stored index must also still fit the new list, because
+            ' it is kept across mode changes.
             If GraphDataIndex < 0 Or GraphDataIndex >= ComboBoxGraphData.Items.Count Then
                 GraphDataIndex = 0
             End If
