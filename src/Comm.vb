@@ -406,7 +406,7 @@ Partial Module Module2
 
                 intRetVal = ReadFile(mintHandle, _
                                 mbytRxBuffer, _
-                                CInt(number), _
+                                number, _
                                 intBytesRead, _
                                 udtOverlap)
                 ' A failed read closes the port and then throws.
@@ -499,7 +499,6 @@ Partial Module Module2
             Dim asc As New System.Text.ASCIIEncoding()
 
             If mintHandle <> INVALID_HANDLE_VALUE Then
-                ReDim mbytTxBuffer(Value.Length - 1)
                 mbytTxBuffer = asc.GetBytes(Value)
                 ' ASCII encodes one byte per character, so this equals Value.Length. Characters
                 ' outside ASCII are sent as "?".
@@ -519,15 +518,12 @@ Partial Module Module2
         ''' </summary>
         Public Sub OutputReset(ByVal Value As String)
             Dim intRetVal As Integer
-            Dim sbytTxBuffer() As Byte
 
             Dim intBytesWritten As Integer = 0
             Dim udtOverlap As OVERLAPPED = Nothing
             Dim intBytesToWrite As Integer = 0
-            Dim asc As New System.Text.ASCIIEncoding()
 
-            Dim sbytTxBuffer2() As Byte = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
-            sbytTxBuffer = sbytTxBuffer2
+            Dim sbytTxBuffer() As Byte = New Byte() {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0}
             If mintHandle <> INVALID_HANDLE_VALUE Then
                 intBytesToWrite = sbytTxBuffer.Length
                 intRetVal = WriteFile(mintHandle, _
