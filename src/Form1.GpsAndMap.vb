@@ -604,11 +604,6 @@ Done:
 
         ' The whole source image is stretched to fit the picture box.
         rec = New Rectangle(0, 0, PictureBoxMap.Size.Width - 1, PictureBoxMap.Size.Height - 1)
-        Dim gu2 As GraphicsUnit
-        gu2 = GraphicsUnit.Pixel
-        Dim sbrush As New SolidBrush(Color.RoyalBlue)
-
-        Dim myFont As New Font(FontFamily.GenericSerif, 8, FontStyle.Bold)
         If MAPORG IsNot Nothing Then MAPORG.Dispose() : MAP.Dispose() : Mapgrf.Dispose()
         ' Read through a stream, so a name with mixed separators opens as other file calls do, into
         ' a copy, so the file is not held open.
@@ -619,11 +614,9 @@ Done:
         Mapgrf = Graphics.FromImage(MAP)
         Dim rec3 As Drawing.Rectangle
         rec3 = New Rectangle(0, 0, MAPORG.Width, MAPORG.Height)
-        Mapgrf.DrawImage(MAPORG, rec, rec3, gu2)  'MAP IMAGE
+        Mapgrf.DrawImage(MAPORG, rec, rec3, GraphicsUnit.Pixel)  'MAP IMAGE
 
         Mapgrf.DrawRectangle(myPen3, 0, 0, PictureBoxMap.Size.Width - 1, PictureBoxMap.Size.Height - 1)
-
-        Dim cyanPen As New System.Drawing.Pen(Color.Cyan)
 
         ' Datum 24 with zero shifts is set on every call, so waypoints are converted the same way
         ' as a lat/lon calibration.

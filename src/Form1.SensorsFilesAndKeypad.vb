@@ -34,11 +34,9 @@ Partial Public Class Form1
 
         SelreliaGetDataInfo(GpsDataReceived)
         If hFileOpen <> 0 And hFileOpen <> -1 Then
-            Dim ffMem As Integer
-            ffMem = GpsDataReceived.FreeMemory
             ' With a data file open, the measurement is refused below 30000 free memory units, the
             ' same limit btnOpenDataFile_Click applies.
-            If ffMem < 30000 Then
+            If GpsDataReceived.FreeMemory < 30000 Then
                 ReadAllSensors = False : Exit Function
             End If
         End If
@@ -114,7 +112,6 @@ RR:
     ''' passed to GpsDataReceived for the reading side.
     ''' </summary>
     Function OpenPortsToMeasure(ByVal PORT As Integer) As Boolean
-        Dim i As Integer
         With NewComm1
             If .PortOpen = True Then .PortOpen = False
             Try
@@ -217,7 +214,7 @@ RR:
         If TabControl1.SelectedIndex <> 1 Then Exit Sub
         Dim p As String
         Me.Text = "SYNCRONIZING MAG(1,2)...."
-        Dim i As Integer, StartTime As Integer
+        Dim i As Integer
 
         ' Example: field "48", bandwidth index 2 and pitch "123" give "@F48B2P00123V011" plus CR.
         ' Pitch is padded to 5 digits and never cut.
@@ -319,7 +316,6 @@ Byt:        strOutPut = p   'CMD for MAG(1,2)
         Else
             data = data + h1.PadLeft(8, " "c) + "  " + h2.PadLeft(8, " "c) + "  " + h3.PadLeft(8, " "c) + "  " + h4.PadLeft(8, " "c) + "  " + p5 + "  " + Convert.ToString(td2.Hour) + ":" + Convert.ToString(td2.Minute) + ":" + Convert.ToString(td2.Second) + "." + p1 + vbCrLf
         End If
-        ReDim txbuff(data.Length - 1)
         txbuff = objEncoder.GetBytes(data)
         SelreliaWriteFile(txbuff, txbuff.Length)
 
@@ -461,7 +457,7 @@ Head:
     Function FileString(ByVal value As String)
         ' Each string becomes one CRLF-terminated line, encoded by objEncoder.
         value = value + vbCrLf
-        ReDim txbuff(value.Length - 1) : txbuff = objEncoder.GetBytes(value)
+        txbuff = objEncoder.GetBytes(value)
         SelreliaWriteFile(txbuff, txbuff.Length)
 
     End Function
