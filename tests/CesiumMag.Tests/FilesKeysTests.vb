@@ -1,4 +1,4 @@
-''' <summary>Jobs 2-5, 7, 9, 14 and 24-29: files, tabs and keys.</summary>
+''' <summary>Files, tabs and keys.</summary>
 Public Class FilesKeysTests
 
     <Fact>

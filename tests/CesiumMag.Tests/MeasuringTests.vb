@@ -1,4 +1,4 @@
-''' <summary>Jobs 10-13: measuring through FastCom1, with the numeric and graphic views.</summary>
+''' <summary>Measuring through FastCom1, with the numeric and graphic views.</summary>
 Public Class MeasuringTests
 
     Private Shared Function Setup(ParamArray ByVal more As String()) As String

@@ -1,4 +1,4 @@
-''' <summary>Jobs 18-23: waypoints, map registry and map, courses and steering.</summary>
+''' <summary>Waypoints, map registry and map, courses and steering.</summary>
 Public Class NavigationTests
 
     ' The CN Tower, published at 43°38'33.24"N 79°23'13.7"W, UTM zone 17, 630084 m E, 4833438 m N.

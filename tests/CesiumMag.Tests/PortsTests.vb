@@ -1,4 +1,4 @@
-''' <summary>Jobs 6, 8 and 15-17: the magnetometer and GPS ports, and the rules of Module2.Comm.</summary>
+''' <summary>The magnetometer and GPS ports, and the rules of Module2.Comm.</summary>
 Public Class PortsTests
 
     Private Shared ReadOnly Readings As String() = {"57001.250", "57002.500"}

@@ -1,4 +1,4 @@
-''' <summary>Job 1: the start, settings from /DiskOnChip/Cmag/Cmag.ini.</summary>
+''' <summary>The start, settings from /DiskOnChip/Cmag/Cmag.ini.</summary>
 Public Class StartTests
 
     <Fact>
