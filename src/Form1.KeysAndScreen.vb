@@ -413,14 +413,14 @@ Partial Public Class Form1
                         Exit Sub
                     End If
                     SelreliaGetDataInfo(GpsDataReceived)
-                    Dim penato As New Pen(Color.Orange)
+                    Dim orangePen As New Pen(Color.Orange)
                     ' The map copy must be taken before the course line is drawn, so that
                     ' answering No can paint the untouched map back.
                     Dim bitm As New Bitmap(MAP)
                     ' The same line is drawn again one pixel down and right to make the course
                     ' line two pixels thick.
-                    Mapgrf.DrawLine(penato, e.X, e.Y, INT1, INT2)
-                    Mapgrf.DrawLine(penato, e.X + 1, e.Y + 1, INT1 + 1, INT2 + 1)
+                    Mapgrf.DrawLine(orangePen, e.X, e.Y, INT1, INT2)
+                    Mapgrf.DrawLine(orangePen, e.X + 1, e.Y + 1, INT1 + 1, INT2 + 1)
                     PictureBoxMap.Invalidate()
                     Application.DoEvents()
                     Dim response As DialogResult
@@ -437,7 +437,7 @@ Partial Public Class Form1
                         GpsDataReceived.lon1 = 500
                         SelreliaSetSetupInfo(GpsDataReceived)
                     End If
-                    penato.Dispose()
+                    orangePen.Dispose()
                     bitm.Dispose()
                 End If
             Else : MessageBox.Show("GPS Not Initialized")

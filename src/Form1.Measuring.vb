@@ -155,10 +155,10 @@ StopMeasuring:
         Return True
 StartMeasuring:
 
-        Dim freeMem As Integer
+        Dim dirSizeI As Integer
 
-        freeMem = CInt(DirSize())
-        GpsDataReceived.FreeMemory = 60000000 - freeMem
+        dirSizeI = CInt(DirSize())
+        GpsDataReceived.FreeMemory = 60000000 - dirSizeI
 
         ' Starting is refused below 30,000 left; the same floor stops measuring from the timer
         ' tick.

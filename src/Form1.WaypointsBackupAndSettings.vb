@@ -87,7 +87,7 @@ Partial Public Class Form1
         Dim xe, ye, xs, ys As Integer
         Dim mybitmap As Bitmap
         Dim myPen As Pen
-        Dim sDown As DialogResult
+        Dim response As DialogResult
 
         If BtnWpMode.Text <> "WpModeON" Or GpsDataReceived.MeasureThreadAlive <> 0 Then Exit Sub
 
@@ -166,9 +166,9 @@ sl0:        SelreliaGetDataInfo(GpsDataReceived)
         PictureBoxMap.Invalidate()
         Application.DoEvents()
 
-        sDown = MessageBox.Show("Keep this course?", "Course", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
+        response = MessageBox.Show("Keep this course?", "Course", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1)
 
-        If sDown = DialogResult.No Then
+        If response = DialogResult.No Then
             Mapgrf.DrawImage(mybitmap, 0, 0)
             PictureBoxMap.Invalidate()
             Application.DoEvents()
