@@ -828,7 +828,7 @@ MeasurDone:
 
         ' The scale text must parse as a number; an empty or non-numeric combo text throws here on
         ' every plotted point.
-        Fraction = num / Convert.ToDouble(CDec(ComboBoxScaleGraphic.Text))
+        Fraction = num / Convert.ToDouble(ComboBoxScaleGraphic.Text)
 
         ' Keeps only the fractional part of num divided by the scale, so the trace wraps instead
         ' of leaving the panel. Int floors, so the result is always at least 0 and below 1. With
