@@ -276,7 +276,6 @@ Partial Public Class Form1
     End Sub
     Private Sub TimerGPS_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerGPS.Tick
 
-        Dim markPen As Pen = Pens.IndianRed
         Dim GPSError As Integer
 
         If SkipFirstGPS = True Then
@@ -409,9 +408,9 @@ Start:      Module2.Comm.PurgeComm(GPSComm.mintHandle, Module2.Comm.PURGE_RXCLEA
                 GPSVIEWMAP.SetPixel(column, row - z - 1, Color.DarkRed)
             Next
 
-            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 10, row - 10, 20, 20)
-            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 11, row - 11, 22, 22)
-            GPSVIEWMAPgrf.DrawEllipse(markPen, column - 12, row - 12, 24, 24)
+            GPSVIEWMAPgrf.DrawEllipse(Pens.IndianRed, column - 10, row - 10, 20, 20)
+            GPSVIEWMAPgrf.DrawEllipse(Pens.IndianRed, column - 11, row - 11, 22, 22)
+            GPSVIEWMAPgrf.DrawEllipse(Pens.IndianRed, column - 12, row - 12, 24, 24)
 
             PictureBoxGPSview.Invalidate()
 
@@ -656,8 +655,7 @@ Done:
             wpXY(xy) = XX
             wpXY(xy + 1) = YY
             '*************************************
-            Dim sbr As Brush = Brushes.Cyan
-            Mapgrf.FillEllipse(sbr, XX - 5, YY - 5, 10, 10)
+            Mapgrf.FillEllipse(Brushes.Cyan, XX - 5, YY - 5, 10, 10)
             Mapgrf.DrawEllipse(myPen3, XX - 6, YY - 6, 12, 12) 'border
             '********************************************
             xy = xy + 2

@@ -6,9 +6,7 @@ Partial Public Class Form1
 
     Public Sub WPUP(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myBrushCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
-        Dim myBrushRed As Brush = Brushes.Red
 
         rect = New Rectangle
 
@@ -20,7 +18,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myBrushCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(Brushes.Cyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         ' Only the 10x10 area around the marker is redrawn.
         PictureBoxMap.Invalidate(rect)
 
@@ -35,7 +33,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myBrushRed, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(Brushes.Red, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
@@ -44,8 +42,6 @@ Partial Public Class Form1
     End Sub
     Public Sub WPDOWN(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim myBrushRed As Brush = Brushes.Red
-        Dim myBrushCyan As Brush = Brushes.Cyan
         Dim rect As Rectangle
 
         rect = New Rectangle
@@ -57,7 +53,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myBrushCyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(Brushes.Cyan, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
 
         ' Stepping back from the first pair jumps past the end so the -= 2 below lands on the last
@@ -75,7 +71,7 @@ Partial Public Class Form1
         rect.Y = wpXY(idlastwpXY + 1) - 5
         rect.X = wpXY(idlastwpXY) - 5
 
-        Mapgrf.FillEllipse(myBrushRed, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
+        Mapgrf.FillEllipse(Brushes.Red, wpXY(idlastwpXY) - 5, wpXY(idlastwpXY + 1) - 5, 10, 10)
         PictureBoxMap.Invalidate(rect)
         Application.DoEvents()
 
